@@ -17,6 +17,7 @@ Partial Module Codesetup
     ''' shown in Windows Forms controls.
     ''' </summary>
     Public LF As String = vbCrLf
+    Public TB As String = vbTab
     Public CIS() As String
     Public NumCIS As Long
     Public NumCISDimmed As Long
@@ -33,6 +34,7 @@ Partial Module Codesetup
     Private OldIFLine(0) As String
     Private LastIF As Integer = 1
     Private i As Integer, whati As Integer
+    Private LCV As Integer, whatLCV As Integer
     Private HowManyOnes As Byte = 0
     Sub AddExpected(ByVal ExpLst As String)
         Dim Texto2 As String = ""

@@ -200,7 +200,7 @@ Finish:
                     ' The first byte is read as a character and compared as a number, so it must
                     ' be a digit. For example, "3" against major version 2 reports an update. A
                     ' non-digit byte throws and is caught below without a message.
-                    If Chr(LV) <= My.Application.Info.Version.Major Then
+                    If CInt(CStr(Chr(LV))) <= My.Application.Info.Version.Major Then
                         MsgBox("There are no avaialible updates!.", MsgBoxStyle.Information, "Update") : Exit Sub
                     End If
                     MsgBox("There is an update available.", MsgBoxStyle.Information, "Update")
@@ -315,7 +315,7 @@ Finish:
         Dim Y As Integer
         Dim i As Integer
         Dim R As String
-        aPoint = Childform.txtScript.GetPositionFromCharIndex(Childform.txtScript.SelectionStart - 1)
+        aPoint = If(Childform.txtScript.SelectionStart > 0, Childform.txtScript.GetPositionFromCharIndex(Childform.txtScript.SelectionStart - 1), New Point)
         ' The list is placed one font line plus 5 px below the character before the caret.
         Y = Childform.txtScript.Top + aPoint.Y + Childform.txtScript.Font.Height + 5
         X = Childform.txtScript.Left + aPoint.X
@@ -347,7 +347,7 @@ Finish:
         Dim Y As Integer
         Dim VarPrefix As String
         Dim i As Integer
-        aPoint = Childform.txtScript.GetPositionFromCharIndex(Childform.txtScript.SelectionStart - 1)
+        aPoint = If(Childform.txtScript.SelectionStart > 0, Childform.txtScript.GetPositionFromCharIndex(Childform.txtScript.SelectionStart - 1), New Point)
         Y = Childform.txtScript.Top + aPoint.Y + Childform.txtScript.Font.Height + 5
         X = Childform.txtScript.Left + aPoint.X
         Childform.lstItems.Items.Clear() : Childform.lstItems.Tag = 0

@@ -77,7 +77,7 @@ Public Class frmScript
             frmMain.ClipFade(False)
             SyntaxTip.RemoveAll()
             lstItems.Visible = False
-            Point = txtScript.GetPositionFromCharIndex(txtScript.SelectionStart - 1)
+            Point = If(txtScript.SelectionStart > 0, txtScript.GetPositionFromCharIndex(txtScript.SelectionStart - 1), New Drawing.Point)
             Y = txtScript.Top + Point.Y + txtScript.Font.Height + 5
             X = txtScript.Left + Point.X
             ' Tips and list are hidden before this exit, so moving to the very start still clears
@@ -439,7 +439,7 @@ skipcolour:
     Private Sub ListVariablesToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ListVariablesToolStripMenuItem.Click
         Dim Y As Integer
         Dim X As Integer
-        Dim Point = txtScript.GetPositionFromCharIndex(txtScript.SelectionStart - 1)
+        Dim Point = If(txtScript.SelectionStart > 0, txtScript.GetPositionFromCharIndex(txtScript.SelectionStart - 1), New Drawing.Point)
         Y = txtScript.Top + Point.Y + txtScript.Font.Height + 5
         X = txtScript.Left + Point.X
 

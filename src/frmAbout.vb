@@ -1,0 +1,14 @@
+Public NotInheritable Class frmAbout
+
+    Private Sub frmAbout_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.Text = "About " & My.Application.Info.Title
+        LabelProductName.Text = My.Application.Info.ProductName
+        LabelVersion.Text = "Version " & My.Application.Info.Version.ToString(3)
+        LabelDescription.Text = My.Application.Info.Description
+    End Sub
+
+    Private Sub OKButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKButton.Click
+        Me.Close()
+    End Sub
+
+End Class
