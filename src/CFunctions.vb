@@ -7,7 +7,7 @@ Module CFunctions
     Public Function MKL(ByRef Value As Integer) As String
         Dim Dest As String
         Dest = Space(4)
-        CopyMemoryMKL(Dest, Value, 4)
+        Dest = Chr(Value And 255) & Chr((Value >> 8) And 255) & Chr((Value >> 16) And 255) & Chr((Value >> 24) And 255)
         MKL = Dest
     End Function
     Public Function CVL(ByRef Argument As String) As Long
@@ -18,7 +18,7 @@ Module CFunctions
             CVL = &H8000000000000000L
             Exit Function
         End If
-        CopyMemoryCVL(Val, Argument, 4)
+        Val = Asc(Mid(Argument, 1, 1)) Or Asc(Mid(Argument, 2, 1)) << 8 Or Asc(Mid(Argument, 3, 1)) << 16 Or Asc(Mid(Argument, 4, 1)) << 24
         CVL = Val
     End Function
     Public Function Count_Chars(ByVal Text As String, ByVal Word As String) As Integer

@@ -41,6 +41,15 @@ Partial Module Codesetup
         With CType(frmMain.ActiveMdiChild, frmScript)
             NewScript = CLanguage(.txtScript.Text, .WinScriptLang, ScriptLangs.Wildman)
             NumStarts = 0
+            ' Comments are blanked to the end of their line, so they are not read as commands and
+            ' the words after them keep their positions.
+            X = InStr(NewScript, "//")
+            Do While X > 0
+                Pass = InStr(X, NewScript, vbLf)
+                If Pass = 0 Then Pass = Len(NewScript) + 1
+                Mid(NewScript, X, Pass - X) = Space(Pass - X)
+                X = InStr(Pass, NewScript, "//")
+            Loop
             NewScript = Replace(NewScript, vbCr, " ") 'Converteer enters in spaties
             NewScript = Replace(NewScript, vbLf, " ") 'Converteer enters in spaties
             NewScript = Replace(NewScript, vbTab, " ") 'Converteer tabs in spaties

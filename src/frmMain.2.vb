@@ -25,7 +25,7 @@ Partial Public Class frmMain
         ChildForm.WinScriptLang = CByte(ScriptLang)
         ' Each line below is joined with LF and indented with TB in Wildman form. Any edit here
         ' must stay valid Wildman, or the conversion will not produce a matching script.
-        txt = "SCRIPT_START"
+        txt = "START_SCRIPT"
         txt = txt & LF & "{"
         txt = txt & LF & TB & "IF = INT_GAME_TIME %0"
         txt = txt & LF & TB & "{"
@@ -40,7 +40,7 @@ Partial Public Class frmMain
         txt = txt & LF & TB & "}"
         txt = txt & LF & TB & "ENDIF"
         txt = txt & LF & "}"
-        txt = txt & LF & "SCRIPT_END"
+        txt = txt & LF & "ENDSCRIPT"
         ' The template is written in Wildman syntax, so it is converted from Wildman to the
         ' child's dialect. This reads ChildForm.WinScriptLang, so the language must be set first.
         txt = CLanguage(txt, ScriptLangs.Wildman, ChildForm.WinScriptLang)

@@ -125,7 +125,7 @@ Partial Public Class frmMain
                     ' matches, "INT_n" is kept. Smaller values are shown as plain numbers.
                     If CheckHex >= &H3E8 Then
                         matchtext = "INT_" & CheckHex
-                        For Located = 0 To 260
+                        For Located = 0 To 261
                             If Codesetup.Vars(Located).VarNum = matchtext Then
                                 matchtext = Codesetup.Vars(Located).Text
                                 Exit For
@@ -194,7 +194,7 @@ Partial Public Class frmMain
 
                         If VarVID(VarNumber) = 2 Then
                             matchtext = "INT_" & ReplaceGameC
-                            For Located = 0 To 260
+                            For Located = 0 To 261
                                 If Codesetup.Vars(Located).VarNum = matchtext Then
                                     matchtext = Codesetup.Vars(Located).Text
                                     Exit For
@@ -286,8 +286,8 @@ Partial Public Class frmMain
 
         Dim LastSlash As String
 
-        ' LastIndexOf gives -1 when there is no backslash, so the title becomes the whole path.
-        LastSlash = Str(OpenFile.LastIndexOf("\"))
+        ' LastIndexOf gives -1 when there is no separator, so the title becomes the whole path.
+        LastSlash = Str(OpenFile.LastIndexOf(IO.Path.DirectorySeparatorChar))
         LastSlash = OpenFile.Substring(CInt(LastSlash) + 1)
         ScriptForm.Text = "Script - '" & LastSlash & "'"
 

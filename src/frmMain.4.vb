@@ -98,7 +98,7 @@ Partial Public Class frmMain
             CheckID = Childform.txtScript.TextLength
             TempID = 0
             Do
-                ch = CheckID - Childform.txtScript.TextLength
+                ch = CheckID - U.Length
                 ' U is consumed one word per pass, and the loop ends once it is empty.
                 LineID = InStr(U, " ")
                 LineText = UCase(Mid$(U, 1, LineID - 1))
@@ -123,9 +123,9 @@ Partial Public Class frmMain
                     If Temp = "" Then
                         If Mid$(LineText, 1, 4) = "INT_" Then
                             j = 0
-                            ' Vars has entries 0 to 260. A named INT_ takes its value from the 5th
+                            ' Vars has entries 0 to 261. A named INT_ takes its value from the 5th
                             ' character of VarNum onward.
-                            Do While j <= 260
+                            Do While j <= 261
                                 If Vars(j).Text = LineText Then
                                     TempID = CreateNewVar(Vars(j).Text, Val(Mid(Vars(j).VarNum, 5)), 2)
                                     ' Hex digits are left-padded to two and then right-padded to

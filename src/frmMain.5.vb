@@ -4,7 +4,7 @@ Partial Public Class frmMain
 #Region " Script Menu Events "
 
 
-    Private Sub TalbetecScriptingToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TalbetecScriptingToolStripMenuItem.Click
+    Private Sub TalbetecScriptingToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WildmanScriptingToolStripMenuItem.Click
         Childform = ActiveMdiChild()
         Dim RS As String = CLanguage(Childform.txtScript.Text, Childform.WinScriptLang, 0)
         ' In Visual Basic an empty string also equals Nothing, so an empty result leaves the
@@ -30,13 +30,13 @@ Partial Public Class frmMain
         End If
 Finish:
         Childform.txtScript.Text = RS
-        ' The dialect codes are 0 for Talbetec, 1 for Belredex and 2 for Simple, matching the
+        ' The dialect codes are 0 for Wildman, 1 for Alacn and 2 for Simple, matching the
         ' checked menu items.
         Childform.WinScriptLang = 0
-        TalbetecScriptingToolStripMenuItem.Checked = True
-        BelredexScriptingToolStripMenuItem.Checked = False
+        WildmanScriptingToolStripMenuItem.Checked = True
+        AlacnScriptingToolStripMenuItem.Checked = False
         SimpleScriptingToolStripMenuItem.Checked = False
-        LangToolStripStatusLabel.Text = "Talbetec Scripting" + Space(20)
+        LangToolStripStatusLabel.Text = "Wildman Scripting" + Space(20)
         ' Recolouring runs only after the new text and WinScriptLang are in place.
         Application.DoEvents()
         Stabilize()
@@ -60,8 +60,8 @@ Finish:
 Finish:
         Childform.txtScript.Text = RS
         Childform.WinScriptLang = 2
-        TalbetecScriptingToolStripMenuItem.Checked = False
-        BelredexScriptingToolStripMenuItem.Checked = False
+        WildmanScriptingToolStripMenuItem.Checked = False
+        AlacnScriptingToolStripMenuItem.Checked = False
         SimpleScriptingToolStripMenuItem.Checked = True
         LangToolStripStatusLabel.Text = "Simple Scripting" + Space(20)
         Application.DoEvents()
@@ -75,8 +75,8 @@ Finish:
     Private Sub ToolsMenu_DropDownOpening(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolsMenu.DropDownOpening
 
         Childform = ActiveMdiChild()
-        TalbetecScriptingToolStripMenuItem.Checked = False
-        BelredexScriptingToolStripMenuItem.Checked = False
+        WildmanScriptingToolStripMenuItem.Checked = False
+        AlacnScriptingToolStripMenuItem.Checked = False
         SimpleScriptingToolStripMenuItem.Checked = False
         ' All three items are cleared first, so with no active script or an unknown dialect value,
         ' none is checked.
@@ -85,10 +85,10 @@ Finish:
         Select Case Childform.WinScriptLang
 
             Case 0
-                TalbetecScriptingToolStripMenuItem.Checked = True
+                WildmanScriptingToolStripMenuItem.Checked = True
 
             Case 1
-                BelredexScriptingToolStripMenuItem.Checked = True
+                AlacnScriptingToolStripMenuItem.Checked = True
 
             Case 2
                 SimpleScriptingToolStripMenuItem.Checked = True

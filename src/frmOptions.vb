@@ -37,9 +37,9 @@ Public Class frmOptions
         SFD.FileName = "Path"
         If SFD.ShowDialog(Me) = DialogResult.OK Then
             Dim FN As String = SFD.FileName
-            ' Keeps the path through its last backslash, so "C:\Scripts\Path" gives "C:\Scripts\".
-            ' With no backslash the index is -1 and the text ends up empty.
-            Dim Ind As String = Str((FN).LastIndexOf("\"))
+            ' Keeps the path through its last separator, so "C:\Scripts\Path" gives "C:\Scripts\".
+            ' With no separator the index is -1 and the text ends up empty.
+            Dim Ind As String = Str((FN).LastIndexOf(IO.Path.DirectorySeparatorChar))
             Ind = FN.Substring(0, CInt(Ind) + 1)
             txtIntDir.Text = Ind
         End If

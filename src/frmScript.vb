@@ -426,7 +426,7 @@ skipcolour:
             Else
                 Exit Do
             End If
-            frmMain.ToolStripProgressBar.Value = i
+            frmMain.ToolStripProgressBar.Value = Math.Min(i, frmMain.ToolStripProgressBar.Maximum)
         Loop
         frmMain.ToolStripProgressBar.Visible = False
         ' Colour_Text leaves a selection on the last coloured word, so the caret is put back where

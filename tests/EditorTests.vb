@@ -12,8 +12,15 @@ Public Class EditorTests
                    Script.txtScript.SelectedText = "DO "
                    Ui.Pump()
                    Assert.StartsWith("DO ", Script.txtScript.Text)
+                   Ui.Replies.Enqueue(DialogResult.Cancel)
+                   Script.Close()
+                   Ui.Pump()
+                   Assert.False(Script.IsDisposed)
+                   Script.Close()
+                   Ui.Pump()
+                   Assert.True(Script.IsDisposed)
+                   Assert.Equal({"Are you sure you want to close this script?", "Are you sure you want to close this script?"}, Ui.Messages.ToArray())
                    Ui.CloseEditor()
-                   Assert.Equal({"Are you sure you want to close this script?"}, Ui.Messages.ToArray())
                End Sub)
     End Sub
 

@@ -88,12 +88,12 @@ Friend Module Ui
     End Function
 
     ''' <summary>The editor's main window as the program reaches it, shown and loaded.</summary>
-    Public Function Editor() As Scripter.frmMain
+    Public Function Editor(ByVal ParamArray Arguments() As String) As Scripter.frmMain
+        ' frmMain_Load opens the file named on the command line, as a start with arguments does.
+        GetType(ApplicationServices.ConsoleApplicationBase).GetProperty("InternalCommandLine", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Scripter.My.MyProject.Application, New ObjectModel.ReadOnlyCollection(Of String)(Arguments))
         Dim Main As Scripter.frmMain = Scripter.My.MyProject.Forms.frmMain
         If Not Main.Visible Then Main.Show()
         Pump()
-        ' Under the test runner the runner's own arguments reach frmMain_Load as a file to open.
-        Messages.Clear()
         Return Main
     End Function
 
