@@ -45,6 +45,8 @@ Public Class Find
         If chkCase.Checked And chkWord.Checked = True Then Find = frmEdit.txtScript.Find(txtFind.Text, frmEdit.txtScript.SelectionStart + frmEdit.txtScript.SelectionLength, RichTextBoxFinds.MatchCase Or RichTextBoxFinds.WholeWord)
         If chkCase.Checked = False And chkWord.Checked = True Then Find = frmEdit.txtScript.Find(txtFind.Text, frmEdit.txtScript.SelectionStart + frmEdit.txtScript.SelectionLength, RichTextBoxFinds.WholeWord)
         If chkCase.Checked = False And chkWord.Checked = False Then Find = frmEdit.txtScript.Find(txtFind.Text, frmEdit.txtScript.SelectionStart + frmEdit.txtScript.SelectionLength, RichTextBoxFinds.None)
+        ' Mono's RichTextBox.Find returns the match without selecting it, as Windows' does.
+        If Find <> -1 Then frmEdit.txtScript.Select(Find, txtFind.Text.Length)
         ' Find returns -1 when nothing matches between the start point and the end of the text;
         ' text before the caret is never searched.
         If Find = -1 Then
@@ -62,6 +64,7 @@ Public Class Find
         If chkCase.Checked And chkWord.Checked = True Then Find = frmEdit.txtScript.Find(txtFind.Text, frmEdit.txtScript.SelectionStart + frmEdit.txtScript.SelectionLength, RichTextBoxFinds.MatchCase Or RichTextBoxFinds.WholeWord)
         If chkCase.Checked = False And chkWord.Checked = True Then Find = frmEdit.txtScript.Find(txtFind.Text, frmEdit.txtScript.SelectionStart + frmEdit.txtScript.SelectionLength, RichTextBoxFinds.WholeWord)
         If chkCase.Checked = False And chkWord.Checked = False Then Find = frmEdit.txtScript.Find(txtFind.Text, frmEdit.txtScript.SelectionStart + frmEdit.txtScript.SelectionLength, RichTextBoxFinds.None)
+        If Find <> -1 Then frmEdit.txtScript.Select(Find, txtFind.Text.Length)
         If Find = -1 Then
             MsgBox("Search text not found!", MsgBoxStyle.Exclamation)
         Else
@@ -83,6 +86,7 @@ Public Class Find
             If chkCase.Checked And chkWord.Checked = True Then Find = frmEdit.txtScript.Find(txtFind.Text, frmEdit.txtScript.SelectionStart + frmEdit.txtScript.SelectionLength, RichTextBoxFinds.MatchCase Or RichTextBoxFinds.WholeWord)
             If chkCase.Checked = False And chkWord.Checked = True Then Find = frmEdit.txtScript.Find(txtFind.Text, frmEdit.txtScript.SelectionStart + frmEdit.txtScript.SelectionLength, RichTextBoxFinds.WholeWord)
             If chkCase.Checked = False And chkWord.Checked = False Then Find = frmEdit.txtScript.Find(txtFind.Text, frmEdit.txtScript.SelectionStart + frmEdit.txtScript.SelectionLength, RichTextBoxFinds.None)
+            If Find <> -1 Then frmEdit.txtScript.Select(Find, txtFind.Text.Length)
             If Find = -1 Then
                 ' LOOPit counts replacements; zero means the first search already failed.
                 If LOOPit = 0 Then MsgBox("Search text not found!", MsgBoxStyle.Exclamation) Else MsgBox("Replace Action Complete!", MsgBoxStyle.Information)

@@ -46,11 +46,10 @@ Partial Public Class frmMain
         txt = CLanguage(txt, ScriptLangs.Wildman, ChildForm.WinScriptLang)
         ChildForm.txtScript.Text = txt
 
-        ' This runs after the text is assigned so the colouring covers the whole converted
-        ' template.
-        ChildForm.Colour_All(1, 0)
-
         ChildForm.Show()
+        ' This runs after the text is assigned so the colouring covers the whole converted
+        ' template, and after Show, since Mono's RichTextBox drops colours set before that.
+        ChildForm.Colour_All(1, 0)
 
         ClipFade(False)
 

@@ -280,8 +280,6 @@ Partial Public Class frmMain
 
         ScriptForm.txtScript.Text = txtX
 
-        ScriptForm.Colour_All(1, 0)
-
         ScriptForm.Show()
 
         Dim LastSlash As String
@@ -298,6 +296,8 @@ Partial Public Class frmMain
         Else
             ScriptForm.WinScriptLang = txtScriptLang
         End If
+        ' Colouring needs the shown window (Mono drops colours set before it) and its dialect.
+        ScriptForm.Colour_All(1, 0)
 
         ScriptForm.WindowState = System.Windows.Forms.FormWindowState.Maximized
 
