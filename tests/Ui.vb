@@ -71,7 +71,10 @@ Friend Module Ui
                     Shown.DialogResult = If(Replies.Count > 0, Replies.Dequeue(), DialogResult.OK)
                 Case "DialogForm"
                     Dim Buttons = Descendants(Shown).OfType(Of Button)()
-                    If FileNames.Count = 0 Then
+                    If Not Buttons.Any(Function(b) b.Text.Contains("Open") Or b.Text.Contains("Save")) Then
+                        ' Not a file dialog: a print or page setup dialog.
+                        If OnForm IsNot Nothing Then OnForm(Shown)
+                    ElseIf FileNames.Count = 0 Then
                         Buttons.First(Function(b) b.Text.Contains("Cancel")).PerformClick()
                     Else
                         Descendants(Shown).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown).Text = FileNames.Dequeue()
