@@ -23,8 +23,8 @@ Public Class Form1
     Private Const CtrlMask As Byte = 8
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim asm As Reflection.Assembly = Reflection.Assembly.GetExecutingAssembly()
-        ' This keeps the trailing backslash, so "C:\app\x.exe" gives "C:\app\".
-        helpdir = Mid(asm.Location, 1, InStrRev(asm.Location, "\"))
+        ' This keeps the trailing separator, so "C:\app\x.exe" gives "C:\app\".
+        helpdir = Mid(asm.Location, 1, InStrRev(asm.Location, IO.Path.DirectorySeparatorChar))
 
         tre_pages.ImageIndex = 1
         tre_pages.SelectedImageIndex = 1
