@@ -49,8 +49,9 @@ Public Class frmScript
             ' The new line gets one tab for each tab or "{" between the line start and the caret.
             Put = LF & New String(vbTab, Indent)
             txtScript.SelectedText = Mid(Put, 1, Put.Length)
-            ' Without this the RichTextBox would also insert its own line break.
-            e.Handled = True
+            ' Without this the RichTextBox would also insert its own line break (under Mono
+            ' Handled alone does not stop it; SuppressKeyPress sets Handled too).
+            e.SuppressKeyPress = True
         End If
         ' TextChanged reads this: Enter, Tab and other codes below 32 skip recolouring, while Back
         ' (8) still recolours.

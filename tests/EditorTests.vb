@@ -71,7 +71,10 @@ Public Class EditorTests
                    Dim Box = NewScript(Main).txtScript
                    Box.Text = "START_SCRIPT" & vbLf & vbTab & "{"
                    Box.Select(Box.TextLength, 0)
-                   Raise(Box, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+                   Dim Enter As New KeyEventArgs(Keys.Enter)
+                   Raise(Box, "OnKeyDown", Enter)
+                   ' The box must not add its own line break as well.
+                   Assert.True(Enter.SuppressKeyPress)
                    Assert.Equal("START_SCRIPT" & vbLf & vbTab & "{" & vbCrLf & vbTab & vbTab, Box.Text.Replace(vbCr & vbCr, vbCr))
                    Ui.CloseEditor()
                End Sub)
