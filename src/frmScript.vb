@@ -416,6 +416,9 @@ skipcolour:
         ' The bar's value is a character position, so its maximum is the text length.
         frmMain.ToolStripProgressBar.Maximum = txtScript.TextLength
         frmMain.ToolStripProgressBar.Visible = True
+        ' The loop below starts at the first line feed, so the line holding Start is coloured here.
+        txtScript.SelectionStart = Start
+        Colour_Text()
         Do
             ' Each pass finds the next line feed and places the caret just after it. Colour_Text
             ' then works on the line holding the caret.

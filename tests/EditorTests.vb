@@ -51,6 +51,7 @@ Public Class EditorTests
         Ui.Run(Sub()
                    Dim Main = Ui.Editor()
                    Dim Box = NewScript(Main).txtScript
+                   Assert.Equal(Drawing.Color.Blue, ColourAt(Box, "START_SCRIPT"))
                    Assert.Equal(Drawing.Color.Blue, ColourAt(Box, "IF"))
                    Assert.Equal(Drawing.Color.Red, ColourAt(Box, "INT_GAME_TIME"))
                    Assert.Equal(Drawing.Color.Green, ColourAt(Box, "//"))
