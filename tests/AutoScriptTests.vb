@@ -1,16 +1,10 @@
 Public Class AutoScriptTests
 
-    Private Function NewScript(ByVal Main As Scripter.frmMain) As Scripter.frmScript
-        Main.NewToolStripMenuItem.PerformClick()
-        Ui.Pump()
-        Return Main.ActiveMdiChild
-    End Function
-
     <Fact>
     Public Sub ScriptInformationIsAppended()
         Ui.Run(Sub()
                    Dim Main = Ui.Editor()
-                   Dim Box = NewScript(Main).txtScript
+                   Dim Box = Ui.NewScript(Main).txtScript
                    Ui.OnForm = Sub(Shown)
                                    Dim Info = TryCast(Shown, Scripter.frmInfoS)
                                    If Info Is Nothing Then Exit Sub
@@ -38,7 +32,7 @@ Public Class AutoScriptTests
         Ui.Run(Sub()
                    Dim Main = Ui.Editor()
                    Scripter.CFunctions.ScriptLang = Scripter.Codesetup.ScriptLangs.Simple
-                   Dim Box = NewScript(Main).txtScript
+                   Dim Box = Ui.NewScript(Main).txtScript
                    Scripter.CFunctions.ScriptLang = Scripter.Codesetup.ScriptLangs.Wildman
                    Dim Listed As New List(Of String)
                    Ui.OnForm = Sub(Shown)

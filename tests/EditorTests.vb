@@ -2,18 +2,6 @@ Imports System.Reflection
 
 Public Class EditorTests
 
-    Private Function NewScript(ByVal Main As Scripter.frmMain) As Scripter.frmScript
-        Main.NewToolStripMenuItem.PerformClick()
-        Ui.Pump()
-        Return Main.ActiveMdiChild
-    End Function
-
-    ''' <summary>Raises a control's event as a key press or a double-click of the user would.</summary>
-    Private Sub Raise(ByVal Target As Control, ByVal Name As String, ByVal Args As EventArgs)
-        GetType(Control).GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Target, {Args})
-        Ui.Pump()
-    End Sub
-
     Private Function ColourAt(ByVal Box As RichTextBox, ByVal Word As String) As Drawing.Color
         Box.Select(Box.Text.IndexOf(Word), Word.Length)
         Return Box.SelectionColor
@@ -28,7 +16,7 @@ Public Class EditorTests
     Public Sub NewScriptOpensAndTakesTyping()
         Ui.Run(Sub()
                    Dim Main = Ui.Editor()
-                   Dim Script = NewScript(Main)
+                   Dim Script = Ui.NewScript(Main)
                    Assert.Contains("Start of initialisation code", Script.txtScript.Text)
                    Script.txtScript.SelectionStart = 0
                    Script.txtScript.SelectedText = "DO "
@@ -50,7 +38,7 @@ Public Class EditorTests
     Public Sub KeywordsVariablesAndCommentsAreColoured()
         Ui.Run(Sub()
                    Dim Main = Ui.Editor()
-                   Dim Box = NewScript(Main).txtScript
+                   Dim Box = Ui.NewScript(Main).txtScript
                    Assert.Equal(Drawing.Color.Blue, ColourAt(Box, "START_SCRIPT"))
                    Assert.Equal(Drawing.Color.Blue, ColourAt(Box, "IF"))
                    Assert.Equal(Drawing.Color.Red, ColourAt(Box, "INT_GAME_TIME"))
@@ -69,14 +57,14 @@ Public Class EditorTests
     Public Sub EnterKeepsTheIndentAndAddsOneAfterABrace()
         Ui.Run(Sub()
                    Dim Main = Ui.Editor()
-                   Dim Box = NewScript(Main).txtScript
+                   Dim Box = Ui.NewScript(Main).txtScript
                    Box.Text = "START_SCRIPT" & vbLf & vbTab & "{"
                    Box.Select(Box.TextLength, 0)
                    Dim Enter As New KeyEventArgs(Keys.Enter)
-                   Raise(Box, "OnKeyDown", Enter)
+                   Ui.Raise(Box, "OnKeyDown", Enter)
                    ' The box must not add its own line break as well.
                    Assert.True(Enter.SuppressKeyPress)
-                   Assert.Equal("START_SCRIPT" & vbLf & vbTab & "{" & vbCrLf & vbTab & vbTab, Box.Text.Replace(vbCr & vbCr, vbCr))
+                   Assert.Equal("START_SCRIPT" & vbLf & vbTab & "{" & vbCrLf & vbTab & vbTab, Box.Text)
                    Ui.CloseEditor()
                End Sub)
     End Sub
@@ -85,7 +73,7 @@ Public Class EditorTests
     Public Sub SyntaxTipsAndTheCommandList()
         Ui.Run(Sub()
                    Dim Main = Ui.Editor()
-                   Dim Script = NewScript(Main)
+                   Dim Script = Ui.NewScript(Main)
                    Dim Box = Script.txtScript
                    Box.Text = "START_SCRIPT" & vbLf & vbTab & "DO SET_BASE_MARKER 1" & vbLf & vbTab & "INCREMENT VAR_1 1" & vbLf & vbTab & "DO "
                    Box.Select(Box.Text.IndexOf(" 1"), 0)
@@ -95,7 +83,7 @@ Public Class EditorTests
                    Box.Select(Box.TextLength, 0)
                    Assert.True(Script.lstItems.Visible)
                    Script.lstItems.SelectedItem = "STATE_TRAIN_PEOPLE"
-                   Raise(Script.lstItems, "OnDoubleClick", EventArgs.Empty)
+                   Ui.Raise(Script.lstItems, "OnDoubleClick", EventArgs.Empty)
                    Assert.EndsWith("DO STATE_TRAIN_PEOPLE", Box.Text)
                    Assert.False(Script.lstItems.Visible)
                    Ui.CloseEditor()
@@ -106,14 +94,14 @@ Public Class EditorTests
     Public Sub VariableListsInsertTheChosenName()
         Ui.Run(Sub()
                    Dim Main = Ui.Editor()
-                   Dim Script = NewScript(Main)
+                   Dim Script = Ui.NewScript(Main)
                    Dim Box = Script.txtScript
                    Box.Text = "START_SCRIPT" & vbLf & vbTab & "SET VAR_7 "
                    Box.Select(Box.TextLength, 0)
                    Main.ListVariablesToolStripMenuItem.PerformClick()
                    Assert.True(Script.lstItems.Visible)
                    Script.lstItems.SelectedItem = "MY_MANA"
-                   Raise(Script.lstItems, "OnDoubleClick", EventArgs.Empty)
+                   Ui.Raise(Script.lstItems, "OnDoubleClick", EventArgs.Empty)
                    Assert.EndsWith("SET VAR_7 INT_MY_MANA", Box.Text)
                    Main.ListUserVariablesToolStripMenuItem.PerformClick()
                    Assert.Equal({"VAR_7"}, Script.lstItems.Items.Cast(Of String)().ToArray())
@@ -128,7 +116,7 @@ Public Class EditorTests
     Public Sub EditMenuFollowsSelectionClipboardAndUndo()
         Ui.Run(Sub()
                    Dim Main = Ui.Editor()
-                   Dim Box = NewScript(Main).txtScript
+                   Dim Box = Ui.NewScript(Main).txtScript
                    Box.Text = "START_SCRIPT"
                    Box.Select(0, 0)
                    Main.ClipFade()
@@ -158,7 +146,7 @@ Public Class EditorTests
     Public Sub FindAndReplace()
         Ui.Run(Sub()
                    Dim Main = Ui.Editor()
-                   Dim Box = NewScript(Main).txtScript
+                   Dim Box = Ui.NewScript(Main).txtScript
                    Box.Text = "DO ON on DONE ON"
                    Box.Select(0, 0)
                    Main.FindToolStripMenuItem.PerformClick()
@@ -188,8 +176,8 @@ Public Class EditorTests
     Public Sub ViewAndWindowsMenus()
         Ui.Run(Sub()
                    Dim Main = Ui.Editor()
-                   NewScript(Main)
-                   NewScript(Main)
+                   Ui.NewScript(Main)
+                   Ui.NewScript(Main)
                    Main.ToolBarToolStripMenuItem.PerformClick()
                    Main.StatusBarToolStripMenuItem.PerformClick()
                    Assert.False(Main.ToolStrip.Visible)

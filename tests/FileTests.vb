@@ -29,8 +29,7 @@ Public Class FileTests
         Dim Dat As String = Ui.TempFile("cpscr001.dat")
         Ui.Run(Sub()
                    Dim Main = Ui.Editor()
-                   Main.NewToolStripMenuItem.PerformClick()
-                   Dim Script As Scripter.frmScript = Main.ActiveMdiChild
+                   Dim Script As Scripter.frmScript = Ui.NewScript(Main)
                    Script.txtScript.Text = Source
                    Script.Tag = Dat
                    Main.SaveToolStripMenuItem.PerformClick()
@@ -66,8 +65,7 @@ Public Class FileTests
     Public Sub UnknownWordStopsTheCompile()
         Ui.Run(Sub()
                    Dim Main = Ui.Editor()
-                   Main.NewToolStripMenuItem.PerformClick()
-                   Dim Script As Scripter.frmScript = Main.ActiveMdiChild
+                   Dim Script As Scripter.frmScript = Ui.NewScript(Main)
                    Script.txtScript.Text = Source.Replace("STATE_DEFEND", "STATE_NOWHERE")
                    Script.Tag = Ui.TempFile("cpscr002.dat")
                    Main.SaveToolStripMenuItem.PerformClick()

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports WindowsApplication5
 
 Public Class GeneratorTests
@@ -19,11 +18,6 @@ Public Class GeneratorTests
         Ui.Pump()
         Return Pages
     End Function
-
-    Private Sub Raise(ByVal Target As Control, ByVal Name As String, ByVal Args As EventArgs)
-        GetType(Control).GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Target, {Args})
-        Ui.Pump()
-    End Sub
 
     ''' <summary>Start with the answers "Alpha" (with the answer "Beta") and a link to a web page.</summary>
     Private Sub Fill(ByVal Pages As Form)
@@ -95,7 +89,7 @@ Public Class GeneratorTests
                    Fill(Pages)
                    Dim Drop = Sub(Dragged As TreeNode, Target As TreeNode, Keys As Integer)
                                   Dim At = Tree.PointToScreen(New Drawing.Point(Target.Bounds.X + 2, Target.Bounds.Y + 2))
-                                  Raise(Tree, "OnDragDrop", New DragEventArgs(New DataObject(Dragged), Keys, At.X, At.Y, DragDropEffects.All, DragDropEffects.Move))
+                                  Ui.Raise(Tree, "OnDragDrop", New DragEventArgs(New DataObject(Dragged), Keys, At.X, At.Y, DragDropEffects.All, DragDropEffects.Move))
                               End Sub
                    Dim Alpha = Tree.TopNode.Nodes(0), Link = Tree.TopNode.Nodes(1)
                    Drop(Alpha, Alpha.Nodes(0), 0)

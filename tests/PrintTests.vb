@@ -14,8 +14,7 @@ Public Class PrintTests
                    Dim Main = Ui.Editor()
                    Main.ClipFade()
                    Assert.False(Main.PrintPreviewToolStripMenuItem.Enabled)
-                   Main.NewToolStripMenuItem.PerformClick()
-                   Dim Script As Scripter.frmScript = Main.ActiveMdiChild
+                   Dim Script As Scripter.frmScript = Ui.NewScript(Main)
                    Script.txtScript.Text = LongScript()
                    Dim Printed As New Text.StringBuilder
                    Dim Pages As Integer = 0
@@ -40,8 +39,7 @@ Public Class PrintTests
         Dim Before As Date = Date.Now
         Ui.Run(Sub()
                    Dim Main = Ui.Editor()
-                   Main.NewToolStripMenuItem.PerformClick()
-                   Dim Script As Scripter.frmScript = Main.ActiveMdiChild
+                   Dim Script As Scripter.frmScript = Ui.NewScript(Main)
                    Script.txtScript.Text = "START_SCRIPT" & vbLf & "{" & vbLf & vbTab & "DO STATE_PRINTED_HERE ON" & vbLf & "}" & vbLf & "ENDSCRIPT"
                    Ui.OnForm = Sub(Shown)
                                    Dim Buttons = Shown.Controls.OfType(Of Button)().Concat(Shown.Controls.Cast(Of Control)().SelectMany(Function(c) c.Controls.OfType(Of Button)()))

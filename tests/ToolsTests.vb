@@ -3,9 +3,7 @@ Public Class ToolsTests
     Private Const Template As String = "START_SCRIPT" & vbLf & "{" & vbLf & vbTab & "IF = INT_GAME_TIME %0" & vbLf & vbTab & "{" & vbLf & vbTab & vbTab & "DO STATE_DEFEND ON" & vbLf & vbTab & "}" & vbLf & vbTab & "ENDIF" & vbLf & "}" & vbLf & "ENDSCRIPT"
 
     Private Function NewScript(ByVal Main As Scripter.frmMain, ByVal Text As String) As Scripter.frmScript
-        Main.NewToolStripMenuItem.PerformClick()
-        Ui.Pump()
-        Dim Script As Scripter.frmScript = Main.ActiveMdiChild
+        Dim Script = Ui.NewScript(Main)
         Script.txtScript.Text = Text
         Return Script
     End Function

@@ -100,6 +100,19 @@ Friend Module Ui
         Return Main
     End Function
 
+    ''' <summary>File > New in the editor, giving the new script window.</summary>
+    Public Function NewScript(ByVal Main As Scripter.frmMain) As Scripter.frmScript
+        Main.NewToolStripMenuItem.PerformClick()
+        Pump()
+        Return Main.ActiveMdiChild
+    End Function
+
+    ''' <summary>Raises a control's event as a key press, double-click or drop of the user would.</summary>
+    Public Sub Raise(ByVal Target As Control, ByVal Name As String, ByVal Args As EventArgs)
+        GetType(Control).GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Target, {Args})
+        Pump()
+    End Sub
+
     ''' <summary>Closes the editor, answering OK to each script window's question.</summary>
     Public Sub CloseEditor()
         Dim Main As Scripter.frmMain = Scripter.My.MyProject.Forms.frmMain
