@@ -239,10 +239,15 @@ Finish:
             StringToPrint = ActiveMdiChild.Controls.Item("txtScript").Text & " " 'Needed for some reason!
             StringToPrint = Replace(StringToPrint, Chr(9), Space(6))
             PrintDialog1.Document = PrintDocument1
+            ' Mono's print and preview dialogs wrap the document's PrintController and leave it
+            ' so, which would send the next preview to the printer or the next print into a
+            ' preview. Each job gets the controller back as it found it.
+            Dim Controller As System.Drawing.Printing.PrintController = PrintDocument1.PrintController
             Ans = PrintDialog1.ShowDialog
             If Ans = System.Windows.Forms.DialogResult.OK Then
                 PrintDocument1.Print()
             End If
+            PrintDocument1.PrintController = Controller
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
@@ -300,7 +305,9 @@ Finish:
             StringToPrint = ActiveMdiChild.Controls.Item("txtScript").Text & " " 'Needed for some reason!
             StringToPrint = Replace(StringToPrint, Chr(9), Space(6))
             PrintPreviewDialog1.Document = PrintDocument1
+            Dim Controller As System.Drawing.Printing.PrintController = PrintDocument1.PrintController
             PrintPreviewDialog1.ShowDialog()
+            PrintDocument1.PrintController = Controller
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try

@@ -86,7 +86,7 @@ Friend Module Ui
         Next
     End Sub
 
-    Private Function Descendants(ByVal Parent As Control) As IEnumerable(Of Control)
+    Public Function Descendants(ByVal Parent As Control) As IEnumerable(Of Control)
         Return Parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(Descendants(c)))
     End Function
 
