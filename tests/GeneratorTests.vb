@@ -112,7 +112,7 @@ Public Class GeneratorTests
                    Menu(Pages, "Save Script")
                    Assert.Equal("You need to have atleast one child page.", Ui.Messages.Single())
                    Fill(Pages)
-                   Part(Of TextBox)(Pages, "txt_question").Text = "Two" & vbCrLf & "lines"
+                   Part(Of TextBox)(Pages, "txt_question").Text = "Two" & vbLf & "lines"
                    Ui.FileNames.Enqueue(Scp)
                    Menu(Pages, "Save Script")
                    Pages.Close()

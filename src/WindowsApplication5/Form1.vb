@@ -398,7 +398,8 @@ Public Class Form1
     Private Sub savenode(ByVal myStream)
         Dim q As String
         q = tre_pages.SelectedNode.Tag
-        q = q.Replace(vbCrLf, "(vbcrlf)")
+        ' A multi-line TextBox under Mono gives bare line feeds, so both kinds of line break are stored.
+        q = q.Replace(vbCrLf, vbLf).Replace(vbLf, "(vbcrlf)")
         myStream.WriteLine(q)
         q = tre_pages.SelectedNode.Text
         myStream.WriteLine(q)
