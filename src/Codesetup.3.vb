@@ -178,9 +178,9 @@ Partial Module Codesetup
                     ReDim Preserve IFLine(IFLine.GetUpperBound(0) + 1)
                     ' IndexOf is 0-based, so adding 1 turns the line feed's index into its 1-based
                     ' position, and Mid then takes everything from "IF" up to but not including
-                    ' the line feed. A last IF line with no line feed gives IFEnd = 0 and a
-                    ' negative length, which throws into the Catch.
+                    ' the line feed. A last IF line with no line feed runs to the end of the script.
                     IFEnd = Script.IndexOf(ControlChars.Lf, IFStart) + 1
+                    If IFEnd = 0 Then IFEnd = Script.Length + 1
                     IFLine(IFLine.GetUpperBound(0)) = Mid(Script, IFStart, IFEnd - IFStart)
                     ' Drops the carriage return left by CRLF line endings, so the stored text
                     ' matches what is later searched for and replaced.

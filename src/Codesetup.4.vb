@@ -27,6 +27,7 @@ Partial Module Codesetup
                     ' IndexOf is zero-based, so +1 gives the 1-based position of the line feed and
                     ' the Mid length stops just before it.
                     IFEnd = Script.IndexOf(Chr(10), IFStart) + 1 'Find end of IF line
+                    If IFEnd = 0 Then IFEnd = Script.Length + 1
                     IFLine(IFLine.GetUpperBound(0)) = Mid$(Script, IFStart, IFEnd - IFStart)
                 Else
                     Exit Do

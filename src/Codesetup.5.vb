@@ -28,10 +28,11 @@ Partial Module Codesetup
                     ' start at index 1, so index 0 is never handled as an IF line.
                     ReDim Preserve IFLine(IFLine.GetUpperBound(0) + 1)
                     ' IndexOf is 0-based, so adding 1 gives the 1-based position of the line feed,
-                    ' and Mid stops just before it. An IF line with no line feed after it gives
-                    ' IFEnd 0, a negative length, and an exception. A carriage return before the
-                    ' line feed stays in the stored line.
+                    ' and Mid stops just before it. An IF line with no line feed after it runs to
+                    ' the end of the script. A carriage return before the line feed stays in the
+                    ' stored line.
                     IFEnd = Script.IndexOf(ControlChars.Lf, IFStart) + 1
+                    If IFEnd = 0 Then IFEnd = Script.Length + 1
                     IFLine(IFLine.GetUpperBound(0)) = Mid(Script, IFStart, IFEnd - IFStart)
                 Else : Exit Do
                 End If
@@ -52,9 +53,9 @@ Partial Module Codesetup
                 ' line.
                 whatLCV = LCV
 
-                ' Any "&&" in the line selects the two-condition form. Only two conditions are
+                ' Any " AND " in the line selects the two-condition form. Only two conditions are
                 ' kept, and anything after the second value is dropped.
-                IFStart = InStr(IFLine(LCV), "&&")
+                IFStart = InStr(IFLine(LCV), " AND ")
                 If Not IFStart = 0 Then
                     ' Every stored line starts with "IF", so this removes exactly that keyword.
                     IFLine(LCV) = IFLine(LCV).Remove(0, 2)
@@ -76,8 +77,7 @@ Partial Module Codesetup
                     IFLine(LCV) = LTrim(IFLine(LCV))
 
 
-                    ' This drops "&&" plus the one character after it, which is expected to be a
-                    ' space.
+                    ' This drops "AND" and the spaces after it.
                     IFLine(LCV) = IFLine(LCV).Remove(0, 3)
                     IFLine(LCV) = LTrim(IFLine(LCV))
 
@@ -99,7 +99,7 @@ Partial Module Codesetup
                         oper(1) = "=="
                     End If
 
-                    ' For example, "IF A = 1 && B > 2 " becomes "IF ( A == 1 && B > 2 )".
+                    ' For example, "IF A = 1 AND B > 2 " becomes "IF ( A == 1 && B > 2 )".
                     CorrectIFLine(LCV) = "IF ( " & group(0) & " " & oper(0) & " " & value(0) & " && " & group(1) & " " & oper(1) & " " & value(1) & " )"
 
 
@@ -120,8 +120,8 @@ Partial Module Codesetup
                     value(0) = IFLine(LCV).Substring(0, IFLine(LCV).IndexOf(" "))
 
 
-                    If oper(0) = "==" Then
-                        oper(0) = "="
+                    If oper(0) = "=" Then
+                        oper(0) = "=="
                     End If
 
                     ' For example, "IF INT_M_PEOPLE > 5 " becomes "IF ( INT_M_PEOPLE > 5 )". The

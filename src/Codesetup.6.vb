@@ -29,9 +29,9 @@ Partial Module Codesetup
                     ' past the "I", and the +1 turns the hit back into a 1-based position.
                     ' Example: tab at 1 and "IF a == 1" at 2-10 with a line feed at 11 give
                     ' IFStart = 2 and IFEnd = 11, a 9-character slice without the line feed. With
-                    ' no line feed after the last IF, IFEnd becomes 0, the length is negative, and
-                    ' the Mid call throws into the Catch block.
+                    ' no line feed after the last IF, the slice runs to the end of the script.
                     IFEnd = Script.IndexOf(Chr(10), IFStart) + 1
+                    If IFEnd = 0 Then IFEnd = Script.Length + 1
                     IFLine(IFLine.GetUpperBound(0)) = Mid(Script, IFStart, IFEnd - IFStart)
                 Else
                     Exit Do

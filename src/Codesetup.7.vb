@@ -69,6 +69,9 @@ Partial Module Codesetup
                         If CIS(NumCIS) = "START_SCRIPT" Then NumStarts = NumStarts + 1 : Start(NumStarts) = "SCRIPT"
                         If CIS(NumCIS) = "ELSE" Then NumStarts = NumStarts + 1 : Start(NumStarts) = "ELSE"
                         If CIS(NumCIS) = "EVERY" Then NumStarts = NumStarts + 1 : Start(NumStarts) = "EVERY"
+                        ' This is the zero-based start of the word, used to select it on error.
+                        ' Pass is the space after the word, so for "IF X" it gives 3 - 2 - 1 = 0.
+                        CISPos(NumCIS) = Pass - Len(CIS(NumCIS)) - 1
                         ' A closing brace is renamed after the innermost open block, so a "}"
                         ' closing an IF becomes "}IF" and the web can demand that closer; the
                         ' block is then popped.
@@ -76,9 +79,6 @@ Partial Module Codesetup
                         ' Only more closers than openers is caught here; openers left unclosed at
                         ' the end pass this check.
                         If NumStarts < 0 Then MsgBox("The amount of { is not equal to the amount of }!") : Exit Sub
-                        ' This is the zero-based start of the word, used to select it on error.
-                        ' Pass is the space after the word, so for "IF X" it gives 3 - 2 - 1 = 0.
-                        CISPos(NumCIS) = Pass - Len(CIS(NumCIS)) - 1
                         NumCIS = NumCIS + 1
                         ' Both arrays grow before slot NumCIS is written, so the index stays
                         ' within bounds.
@@ -137,7 +137,8 @@ Found:
                 If GEFUNDEN = False Then
                     MsgBox("Wrong expectation: " & LF & "In script: " & PutScr & LF & "Expected: " & ErrorTeks & LF & "Group: " & ainum)
                     .txtScript.SelectionStart = CISPos(CPlus)
-                    .txtScript.SelectionLength = Len(CIS(CPlus))
+                    ' A renamed closing brace such as "}SCRIPT" stands for the one "}" in the script.
+                    .txtScript.SelectionLength = If(CIS(CPlus).StartsWith("}"), 1, Len(CIS(CPlus)))
                     .txtScript.Focus()
                     Exit Sub
                 End If

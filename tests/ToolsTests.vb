@@ -81,6 +81,11 @@ Public Class ToolsTests
                    Main.ScriptCheckerToolStripMenuItem.PerformClick()
                    Assert.StartsWith("Wrong expectation: " & vbCrLf & "In script: MAYBE" & vbCrLf & "Expected: ON OFF", Ui.Messages.First())
                    Assert.Equal("MAYBE", Script.txtScript.SelectedText)
+                   ' Without its ENDIF the script's closing brace is the unexpected word.
+                   Script.txtScript.Text = Template.Replace(vbTab & "ENDIF" & vbLf, "")
+                   Main.ScriptCheckerToolStripMenuItem.PerformClick()
+                   Assert.StartsWith("Wrong expectation: " & vbCrLf & "In script: }SCRIPT" & vbCrLf & "Expected: ELSE ENDIF", Ui.Messages(1))
+                   Assert.Equal({Script.txtScript.TextLength - 11, 1}, {Script.txtScript.SelectionStart, Script.txtScript.SelectionLength})
                    Ui.CloseEditor()
                End Sub)
     End Sub
@@ -112,6 +117,11 @@ Public Class ToolsTests
                    Converter.cmdConvert.PerformClick()
                    Assert.Equal("IF Statment could not be converted!", Ui.Messages.Single())
                    Assert.Equal("IF BOTH = VAR_1" & vbLf, Converter.txtInput.SelectedText)
+                   ' The same as the last line, with no line break after it.
+                   Converter.txtInput.Text = "{" & vbLf & vbTab & "IF > VAR_A"
+                   Converter.cmdConvert.PerformClick()
+                   Assert.Equal("IF Statment could not be converted!", Ui.Messages(1))
+                   Assert.Equal("IF > VAR_A", Converter.txtInput.SelectedText)
                    Converter.Close()
                    Ui.CloseEditor()
                End Sub)
