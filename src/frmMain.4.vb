@@ -68,22 +68,24 @@ Partial Public Class frmMain
         U = Replace(U, vbLf, " ")
         U = Replace(U, Chr(9), " ")
 
-        txtX = txtX & "  "
+        ' The decompiler shows each EVERY number one higher than stored, so one is taken off
+        ' here. A number that loses a digit is padded with a space, e.g. "%10 " gives "%9  ".
+        U = U & "  "
         Try
             PX = 1
             Do
                 ' Adding 7 steps PX past "EVERY %". A failed search returns 0, so 7 means nothing
                 ' was found.
-                PX = InStr(PX, txtX, "EVERY %", vbBinaryCompare) + 7
+                PX = InStr(PX, U, "EVERY %", vbBinaryCompare) + 7
                 If PX = 7 Then Exit Do
-                PX2 = InStr(PX, txtX, " ")
-                Num = Int(Mid$(txtX, PX, PX2 - PX)) - 2
-                Mid(txtX, PX, PX2 - PX) = Num
-                If Mid$(txtX, PX2 + 1, 1) = " %" Then
+                PX2 = InStr(PX, U, " ")
+                Num = Int(Mid$(U, PX, PX2 - PX)) - 1
+                Mid(U, PX, PX2 - PX) = LSet(Num, PX2 - PX)
+                If Mid$(U, PX2, 2) = " %" Then
                     PX = PX2 + 2
-                    PX2 = InStr(PX, txtX, " ")
-                    Num = Int(Mid$(txtX, PX, PX2 - PX)) - 2
-                    Mid(txtX, PX, PX2 - PX) = Num
+                    PX2 = InStr(PX, U, " ")
+                    Num = Int(Mid$(U, PX, PX2 - PX)) - 1
+                    Mid(U, PX, PX2 - PX) = LSet(Num, PX2 - PX)
                 End If
             Loop
         Catch
@@ -98,7 +100,7 @@ Partial Public Class frmMain
             CheckID = Childform.txtScript.TextLength
             TempID = 0
             Do
-                ch = CheckID - U.Length
+                ch = CheckID - Childform.txtScript.TextLength
                 ' U is consumed one word per pass, and the loop ends once it is empty.
                 LineID = InStr(U, " ")
                 LineText = UCase(Mid$(U, 1, LineID - 1))
@@ -178,6 +180,9 @@ Partial Public Class frmMain
                         ' four-digit hex token. Any other unmatched word aborts with the file left
                         ' partly written.
                         If LineText.Length <> 4 Then
+                            ' U has lost its comments and may come from another dialect, so the
+                            ' word is found in the script: its first use outside a // comment.
+                            ch = System.Text.RegularExpressions.Regex.Match(Childform.txtScript.Text, "^(?:(?!//).)*?(?<!\S)(" & System.Text.RegularExpressions.Regex.Escape(LineText) & ")(?!\S)", System.Text.RegularExpressions.RegexOptions.Multiline Or System.Text.RegularExpressions.RegexOptions.IgnoreCase).Groups(1).Index
                             Childform.txtScript.SelectionStart = ch
                             Childform.txtScript.SelectionLength = LineText.Length
                             Childform.txtScript.Focus() : Childform.txtScript.Refresh()
@@ -240,7 +245,9 @@ Partial Public Class frmMain
     End Function
 
     Private Sub ExitToolsStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
-        Application.Exit()
+        ' Closing the main window asks each script once and ends the program; Mono's
+        ' Application.Exit asks twice and then leaves the program running without a window.
+        Me.Close()
     End Sub
 
     Sub ClipFade(Optional ByVal FormClosing As Boolean = False)

@@ -1,6 +1,6 @@
 Public Class FileTests
 
-    Private Const Source As String = "START_SCRIPT" & vbLf & "{" & vbLf & vbTab & "IF > INT_BLOODLUST %0" & vbLf & vbTab & "{" & vbLf & vbTab & vbTab & "SET VAR_3 INT_MY_MANA" & vbLf & vbTab & vbTab & "DO STATE_DEFEND ON" & vbLf & vbTab & "}" & vbLf & vbTab & "ENDIF" & vbLf & "}" & vbLf & "ENDSCRIPT"
+    Private Const Source As String = "START_SCRIPT" & vbLf & "{" & vbLf & vbTab & "IF > INT_BLOODLUST %0" & vbLf & vbTab & "{" & vbLf & vbTab & vbTab & "SET VAR_3 INT_MY_MANA" & vbLf & vbTab & vbTab & "DO STATE_DEFEND ON" & vbLf & vbTab & "}" & vbLf & vbTab & "ENDIF" & vbLf & vbTab & "EVERY %10" & vbLf & vbTab & "{" & vbLf & vbTab & "}" & vbLf & vbTab & "EVERY %100 %5" & vbLf & vbTab & "{" & vbLf & vbTab & "}" & vbLf & "}" & vbLf & "ENDSCRIPT"
 
     Private Function Words(ByVal Text As String) As String
         Return String.Join(" ", Text.Split({" "c, vbTab, vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries))
@@ -65,13 +65,38 @@ Public Class FileTests
     Public Sub UnknownWordStopsTheCompile()
         Ui.Run(Sub()
                    Dim Main = Ui.Editor()
-                   Dim Script As Scripter.frmScript = Ui.NewScript(Main)
-                   Script.txtScript.Text = Source.Replace("STATE_DEFEND", "STATE_NOWHERE")
-                   Script.Tag = Ui.TempFile("cpscr002.dat")
-                   Main.SaveToolStripMenuItem.PerformClick()
-                   Assert.Equal("ERROR while compiling! Unknown command: STATE_NOWHERE", Ui.Messages.Single())
-                   Assert.Equal("STATE_NOWHERE", Script.txtScript.SelectedText)
+                   For Each Lang In {Scripter.Codesetup.ScriptLangs.Wildman, Scripter.Codesetup.ScriptLangs.Alacn, Scripter.Codesetup.ScriptLangs.Simple}
+                       Scripter.CFunctions.ScriptLang = Lang
+                       Dim Script As Scripter.frmScript = Ui.NewScript(Main)
+                       ' In the template's main block, after its comment.
+                       Script.txtScript.Text = Script.txtScript.Text.Replace("main script code *******************************", "main script code ******************************* STATE_NOWHERE" & vbLf & vbTab & vbTab & "DO STATE_NOWHERE ON")
+                       Script.Tag = Ui.TempFile("cpscr002.dat")
+                       Main.SaveToolStripMenuItem.PerformClick()
+                       Assert.Equal("ERROR while compiling! Unknown command: STATE_NOWHERE", Ui.Messages.Last())
+                       Assert.Equal(Script.txtScript.Text.IndexOf("DO STATE_NOWHERE") + 3, Script.txtScript.SelectionStart)
+                       Assert.Equal("STATE_NOWHERE", Script.txtScript.SelectedText)
+                   Next
+                   Scripter.CFunctions.ScriptLang = Scripter.Codesetup.ScriptLangs.Wildman
                    Ui.CloseEditor()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ExitAsksOncePerScript()
+        Ui.Run(Sub()
+                   Dim Main = Ui.Editor()
+                   Ui.NewScript(Main)
+                   Ui.Replies.Enqueue(DialogResult.Cancel)
+                   Main.ExitToolStripMenuItem.PerformClick()
+                   Ui.Pump()
+                   Assert.Single(Ui.Messages)
+                   Assert.Single(Main.MdiChildren)
+                   Assert.True(Main.Visible)
+                   Main.ExitToolStripMenuItem.PerformClick()
+                   Ui.Pump()
+                   Assert.Equal(2, Ui.Messages.Count)
+                   Assert.True(Main.IsDisposed)
+                   Scripter.My.MyProject.Forms.frmMain = Nothing
                End Sub)
     End Sub
 
