@@ -49,6 +49,9 @@ Public Class frmScript
             ' The new line gets one tab for each tab or "{" between the line start and the caret.
             Put = LF & New String(vbTab, Indent)
             txtScript.SelectedText = Mid(Put, 1, Put.Length)
+            ' Mono's RichTextBox repaints only the caret's line after a line break is inserted,
+            ' which would leave the lines below drawn stale.
+            txtScript.Invalidate()
             ' Without this the RichTextBox would also insert its own line break (under Mono
             ' Handled alone does not stop it; SuppressKeyPress sets Handled too).
             e.SuppressKeyPress = True
@@ -63,7 +66,8 @@ Public Class frmScript
     End Sub
 
     Private Sub txtScript_MouseWheel(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles txtScript.MouseWheel
-        SyntaxTip.RemoveAll()
+        ' Under Mono RemoveAll leaves a tip shown with Show on screen, so it is hidden as well.
+        SyntaxTip.RemoveAll() : SyntaxTip.Hide(txtScript)
         lstItems.Visible = False
     End Sub
 
@@ -76,7 +80,7 @@ Public Class frmScript
         Dim Point As Drawing.Point
         Try
             frmMain.ClipFade(False)
-            SyntaxTip.RemoveAll()
+            SyntaxTip.RemoveAll() : SyntaxTip.Hide(txtScript)
             lstItems.Visible = False
             Point = If(txtScript.SelectionStart > 0, txtScript.GetPositionFromCharIndex(txtScript.SelectionStart - 1), New Drawing.Point)
             Y = txtScript.Top + Point.Y + txtScript.Font.Height + 5

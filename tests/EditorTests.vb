@@ -58,13 +58,18 @@ Public Class EditorTests
         Ui.Run(Sub()
                    Dim Main = Ui.Editor()
                    Dim Box = Ui.NewScript(Main).txtScript
-                   Box.Text = "START_SCRIPT" & vbLf & vbTab & "{"
-                   Box.Select(Box.TextLength, 0)
+                   Box.Text = "START_SCRIPT" & vbLf & vbTab & "{" & vbLf & "ENDSCRIPT"
+                   Box.Select(Box.Text.IndexOf(vbLf & "ENDSCRIPT"), 0)
+                   Ui.Pump()
+                   Dim Repainted As New List(Of Drawing.Rectangle)
+                   AddHandler Box.Invalidated, Sub(s, e) Repainted.Add(e.InvalidRect)
                    Dim Enter As New KeyEventArgs(Keys.Enter)
                    Ui.Raise(Box, "OnKeyDown", Enter)
                    ' The box must not add its own line break as well.
                    Assert.True(Enter.SuppressKeyPress)
-                   Assert.Equal("START_SCRIPT" & vbLf & vbTab & "{" & vbCrLf & vbTab & vbTab, Box.Text)
+                   Assert.Equal("START_SCRIPT" & vbLf & vbTab & "{" & vbCrLf & vbTab & vbTab & vbLf & "ENDSCRIPT", Box.Text)
+                   ' The lines below the new one are drawn again.
+                   Assert.Contains(Repainted, Function(r) r.Contains(Box.GetPositionFromCharIndex(Box.TextLength - 1)))
                    Ui.CloseEditor()
                End Sub)
     End Sub
@@ -80,6 +85,8 @@ Public Class EditorTests
                    Assert.StartsWith("SET_BASE_MARKER (Marker Index)", TipText(Script))
                    Box.Select(Box.Text.IndexOf("VAR_1"), 0)
                    Assert.StartsWith("INCREMENT (Variable) (Value)", TipText(Script))
+                   Box.Select(0, 0)
+                   Assert.Equal("", TipText(Script))
                    Box.Select(Box.TextLength, 0)
                    Assert.True(Script.lstItems.Visible)
                    Script.lstItems.SelectedItem = "STATE_TRAIN_PEOPLE"
