@@ -163,6 +163,9 @@ Module CFunctions
         SetScrollPos(Childform.txtScript.Handle, SBS_VERT, scrollY, True)
         PostMessageA(Childform.txtScript.Handle, WM_VSCROLL, SB_THUMBPOSITION + 65536 * scrollY, 0)
         LockWindowUpdate(Nothing)
+        ' Windows redraws a window when it is unlocked. Mono's RichTextBox also needs this after
+        ' an insertion with line breaks, or the lines below stay drawn stale.
+        Childform.txtScript.Invalidate()
     End Sub
 
     Public RecentFile(3) As String

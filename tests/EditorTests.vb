@@ -45,8 +45,11 @@ Public Class EditorTests
                    Assert.Equal(Drawing.Color.Green, ColourAt(Box, "//"))
                    ' A pasted line is coloured too.
                    My.Computer.Clipboard.SetText(vbLf & vbTab & "SET VAR_1 INT_MY_MANA")
-                   Box.Select(Box.Text.IndexOf("ENDSCRIPT") - 1, 0)
+                   Box.Select(Box.Text.IndexOf(vbLf), 0)
+                   Dim Repainted As New List(Of Drawing.Rectangle)
+                   AddHandler Box.Invalidated, Sub(s, e) Repainted.Add(e.InvalidRect)
                    Main.PasteToolStripMenuItem.PerformClick()
+                   Assert.Contains(Repainted, Function(r) r.Contains(Box.GetPositionFromCharIndex(Box.TextLength - 1)))
                    Assert.Equal(Drawing.Color.Blue, ColourAt(Box, "SET "))
                    Assert.Equal(Drawing.Color.Red, ColourAt(Box, "INT_MY_MANA"))
                    Ui.CloseEditor()
