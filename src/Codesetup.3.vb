@@ -131,7 +131,10 @@ Partial Module Codesetup
             ' receives.
             Return ALACNtoSIMPLE(WILDMANtoALACN(Script))
         ElseIf From = ScriptLangs.Simple And Too = ScriptLangs.Wildman Then 'Script needs to go from Simple to Wildman
-            Return ALACNtoWILDMAN(SIMPLEtoALACN(Script))
+            ' An error marker from the first pass goes back as it is; the second would mark its numbers.
+            Dim Alacn As String = SIMPLEtoALACN(Script)
+            If Mid(Alacn, 1, 2) = Chr(3) & Chr(7) Then Return Alacn
+            Return ALACNtoWILDMAN(Alacn)
         ElseIf From = ScriptLangs.Simple And Too = ScriptLangs.Alacn Then 'Script needs to go from Simple to Alacn
             Return SIMPLEtoALACN(Script)
         ElseIf From = ScriptLangs.Alacn And Too = ScriptLangs.Simple Then 'Script needs to go from Alacn to Simple
@@ -150,9 +153,8 @@ Partial Module Codesetup
         ReDim IFLine(0)
         IFStart = Nothing
         IFEnd = Nothing
-        ' The first search starts at LastIF + 1, which is character 2, so a tab in the very first
-        ' character is not searched.
-        LastIF = 1
+        ' The first search starts at LastIF + 1, the first character.
+        LastIF = 0
         HowManyOnes = 0
         i = 0
         whati = 0

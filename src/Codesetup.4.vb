@@ -44,6 +44,8 @@ Partial Module Codesetup
                 whati = i
                 IFStart = InStr(IFLine(i), "&&") 'Is this a BOTH IF statement?
                 If IFStart <> 0 Then 'Found !!!
+                    ' The game's IF BOTH takes two conditions, so a third one is reported.
+                    If InStr(IFStart + 2, IFLine(i), "&&") <> 0 Then Throw New FormatException()
                     IFLine(i) = IFLine(i).Remove(0, 4)
                     IFLine(i) = LTrim(IFLine(i))
 

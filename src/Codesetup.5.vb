@@ -53,10 +53,11 @@ Partial Module Codesetup
                 ' line.
                 whatLCV = LCV
 
-                ' Any " AND " in the line selects the two-condition form. Only two conditions are
-                ' kept, and anything after the second value is dropped.
+                ' Any " AND " in the line selects the two-condition form. The game's IF takes two
+                ' conditions at most, so a third one is reported.
                 IFStart = InStr(IFLine(LCV), " AND ")
                 If Not IFStart = 0 Then
+                    If InStr(IFStart + 4, IFLine(LCV), " AND ") <> 0 Then Throw New FormatException()
                     ' Every stored line starts with "IF", so this removes exactly that keyword.
                     IFLine(LCV) = IFLine(LCV).Remove(0, 2)
                     IFLine(LCV) = LTrim(IFLine(LCV))
@@ -142,8 +143,6 @@ Partial Module Codesetup
 
             Next
             '***Renaming***
-            Script = Replace(Script, "GUARD_TOWER", "DRUM_TOWER")
-
             ' Replace works on substrings across the whole script and is case-sensitive. Each
             ' later line sees the output of the earlier ones, so the order of these lines matters.
             ' Patterns ending in a space only match a name followed by a space. The same name
@@ -165,7 +164,7 @@ Partial Module Codesetup
             'Costs---------------------------------------------------
             Script = Replace(Script, "BLAST_COST ", "M_SPELL_BLAST_COST ")
             Script = Replace(Script, "LIGHTNING_COST ", "M_SPELL_LIGHTNING_COST ")
-            Script = Replace(Script, "TORNADO_COST ", "M_SPELL_TORNDAO_COST ")
+            Script = Replace(Script, "TORNADO_COST ", "M_SPELL_TORNADO_COST ")
             Script = Replace(Script, "SWARM_COST ", "M_SPELL_SWARM_COST ")
             Script = Replace(Script, "INVISIBILITY_COST ", "M_SPELL_INVISIBILITY_COST ")
             Script = Replace(Script, "HYPNOTISE_COST ", "M_SPELL_HYPNOTISE_COST ")
@@ -234,6 +233,8 @@ Partial Module Codesetup
             Script = Replace(Script, "G_FIREWARRIOR_HUT ", "G_BUILDING_FIREWARRIOR_TRAIN ")
             Script = Replace(Script, "G_BOAT_HUT ", "G_BUILDING_BOAT_HUT ")
             Script = Replace(Script, "G_BALLOON_HUT ", "G_BUILDING_AIRSHIP_HUT ")
+            ' The general name comes after the per-player building names, which hold it too.
+            Script = Replace(Script, "GUARD_TOWER", "DRUM_TOWER")
 
             Script = Replace(Script, "M_BRAVE ", "M_PERSON_BRAVE ")
             Script = Replace(Script, "M_WARRIOR ", "M_PERSON_WARRIOR ")
@@ -283,7 +284,6 @@ Partial Module Codesetup
             ' comes before LANDBRIDGE.
             Script = Replace(Script, "AOD", "ANGEL_OF_DEATH")
             Script = Replace(Script, "ARMAGEDDON", "WRATH_OF_GOD")
-            Script = Replace(Script, "PREACHER ", "RELIGIOUS ")
             ' The trailing space keeps these lines from touching plural names such as
             ' ATTR_SPY_HUTS. Those are still intact when the attribute block below renames them.
             Script = Replace(Script, "SPY_HUT ", "SPY_TRAIN ")
@@ -295,13 +295,13 @@ Partial Module Codesetup
             Script = Replace(Script, "INT_M_BALLOON ", "INT_M_VEHICLE_AIRSHIP ")
 
             Script = Replace(Script, "INT_B_BOAT ", "INT_B_VEHICLE_BOAT ")
-            Script = Replace(Script, "INT_B_BALLOON ", "INT_B_VEHICLE_BOAT ")
+            Script = Replace(Script, "INT_B_BALLOON ", "INT_B_VEHICLE_AIRSHIP ")
             Script = Replace(Script, "INT_R_BOAT ", "INT_R_VEHICLE_BOAT ")
-            Script = Replace(Script, "INT_R_BALLOON ", "INT_R_VEHICLE_BOAT ")
+            Script = Replace(Script, "INT_R_BALLOON ", "INT_R_VEHICLE_AIRSHIP ")
             Script = Replace(Script, "INT_Y_BOAT ", "INT_Y_VEHICLE_BOAT ")
-            Script = Replace(Script, "INT_Y_BALLOON ", "INT_Y_VEHICLE_BOAT ")
+            Script = Replace(Script, "INT_Y_BALLOON ", "INT_Y_VEHICLE_AIRSHIP ")
             Script = Replace(Script, "INT_G_BOAT ", " INT_G_VEHICLE_BOAT ")
-            Script = Replace(Script, "INT_G_BALLOON ", "INT_G_VEHICLE_BOAT ")
+            Script = Replace(Script, "INT_G_BALLOON ", "INT_G_VEHICLE_AIRSHIP ")
 
             Script = Replace(Script, "CAMERA_Y ", "CAMERA_Z ")
 
@@ -356,6 +356,8 @@ Partial Module Codesetup
             Script = Replace(Script, "ATTR_SPY_CHECK_FREQUENCY ", "INT_ATTR_SPY_CHECK_FREQUENCY ") 'ok (*)
             Script = Replace(Script, "ATTR_SPY_DETECTION ", "INT_ATTR_SPY_DISCOVER_CHANCE ") 'ok
             Script = Replace(Script, "ATTR_USE_PREACHERS_FOR_DEFENCE ", "INT_ATTR_USE_PREACHER_FOR_DEFENCE ") 'ok
+            ' After the attributes, so ATTR_ATTACK_PREACHER is still whole when its line runs.
+            Script = Replace(Script, "PREACHER ", "RELIGIOUS ")
 
             Return Script
         Catch e As Exception

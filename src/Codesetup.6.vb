@@ -6,7 +6,7 @@ Partial Module Codesetup
     Function ALACNtoSIMPLE(ByVal Script As String)
 
         'Converts if statements into corresponding SIMPLE if statements, joining an && (and) into AND
-        'IE: "IF a == 1 && b == 2" becomes
+        'IE: "IF ( a == 1 && b == 2 )" becomes
         '"IF a = 1 AND b = 2 THEN"
 
         Reset_Variables()
@@ -53,6 +53,8 @@ Partial Module Codesetup
                 ' IFStart is reused here as the position of "&&"; 0 means a single condition.
                 IFStart = InStr(IFLine(i), "&&", CompareMethod.Binary)
                 If IFStart <> 0 Then
+                    ' The game's IF takes two conditions at most, so a third one is reported.
+                    If InStr(IFStart + 2, IFLine(i), "&&") <> 0 Then Throw New FormatException()
                     ' This drops the first four characters, the "IF " keyword and the one
                     ' character after it.
                     IFLine(i) = IFLine(i).Remove(0, 4)
@@ -85,8 +87,7 @@ Partial Module Codesetup
                     [Operator](1) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
                     IFLine(i) = IFLine(i).Remove(0, [Operator](1).Length)
                     IFLine(i) = LTrim(IFLine(i))
-                    ' Anything after the second value, including a further && clause, is not
-                    ' carried into the new line.
+                    ' Anything after the second value is not carried into the new line.
                     ScriptVar(1) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
                     ' Only "==" is rewritten; every other operator is copied unchanged.
                     If [Operator](0) = "==" Then [Operator](0) = "="
@@ -132,7 +133,6 @@ Partial Module Codesetup
             ' sees the output of the calls before it. A shorter name replaced earlier therefore
             ' also changes every longer name that contains it, before the more specific lines
             ' further down run.
-            Script = Replace(Script, "DRUM_TOWER", "GUARD_TOWER")
             Script = Replace(Script, "MY_NUM_PEOPLE", "M_PEOPLE")
             Script = Replace(Script, "BLUE_PEOPLE", "B_PEOPLE")
             Script = Replace(Script, "RED_PEOPLE", "R_PEOPLE")
@@ -147,7 +147,7 @@ Partial Module Codesetup
             'All Spell Replaces
             Script = Replace(Script, "M_SPELL_BLAST_COST", "BLAST_COST")
             Script = Replace(Script, "M_SPELL_LIGHTNING_COST", "LIGHTNING_COST")
-            Script = Replace(Script, "M_SPELL_TORNDAO_COST", "TORNADO_COST")
+            Script = Replace(Script, "M_SPELL_TORNADO_COST", "TORNADO_COST")
             Script = Replace(Script, "M_SPELL_SWARM_COST", "SWARM_COST")
             Script = Replace(Script, "M_SPELL_INVISIBILITY_COST", "INVISIBILITY_COST")
             Script = Replace(Script, "M_SPELL_HYPNOTISE_COST", "HYPNOTISE_COST")
@@ -217,6 +217,8 @@ Partial Module Codesetup
             Script = Replace(Script, "G_BUILDING_FIREWARRIOR_TRAIN", "G_FIREWARRIOR_HUT")
             Script = Replace(Script, "G_BUILDING_BOAT_HUT", "G_BOAT_HUT")
             Script = Replace(Script, "G_BUILDING_AIRSHIP_HUT", "G_BALLOON_HUT")
+            ' The general name comes after the per-player building names, which hold it too.
+            Script = Replace(Script, "DRUM_TOWER", "GUARD_TOWER")
 
             'All Person Replaces
             Script = Replace(Script, "M_PERSON_BRAVE", "M_BRAVE")
@@ -261,18 +263,9 @@ Partial Module Codesetup
 
             'All the vehicle stuff
             Script = Replace(Script, "GHOST_ARMY", "GHOSTARMY")
-            Script = Replace(Script, "LAND_BRIDGE", "LANDBRIDE")
+            Script = Replace(Script, "LAND_BRIDGE", "LANDBRIDGE")
             Script = Replace(Script, "ANGEL_OF_DEATH", "AOD")
             Script = Replace(Script, "WRATH_OF_GOD", "ARMAGEDDON")
-
-            'All Upgrades
-            Script = Replace(Script, "RELIGIOUS", "PREACHER")
-            ' The general _TRAIN and _HUT names come after the per-player building names, so those
-            ' are already in their final form.
-            Script = Replace(Script, "SPY_TRAIN", "SPY_HUT")
-            Script = Replace(Script, "WARRIOR_TRAIN", "WARRIOR_HUT")
-            Script = Replace(Script, "FIREWARRIOR_TRAIN", "FIREWARRIOR_HUT")
-            Script = Replace(Script, "AIRSHIP_HUT", "BALLOON_HUT")
 
             Script = Replace(Script, "M_VEHICLE_BOAT", "M_BOAT")
             Script = Replace(Script, "M_VEHICLE_AIRSHIP", "M_BALLOON")
@@ -341,6 +334,15 @@ Partial Module Codesetup
             Script = Replace(Script, "INT_ATTR_SPY_CHECK_FREQUENCY", "ATTR_SPY_CHECK_FREQUENCY")
             Script = Replace(Script, "INT_ATTR_SPY_DISCOVER_CHANCE", "ATTR_SPY_DETECTION")
             Script = Replace(Script, "INT_ATTR_USE_PREACHER_FOR_DEFENCE", "ATTR_USE_PREACHERS_FOR_DEFENCE")
+
+            'All Upgrades
+            Script = Replace(Script, "RELIGIOUS", "PREACHER")
+            ' The general _TRAIN and _HUT names come after the per-player building names and the
+            ' attributes, so those are already in their final form.
+            Script = Replace(Script, "SPY_TRAIN", "SPY_HUT")
+            Script = Replace(Script, "WARRIOR_TRAIN", "WARRIOR_HUT")
+            Script = Replace(Script, "FIREWARRIOR_TRAIN", "FIREWARRIOR_HUT")
+            Script = Replace(Script, "AIRSHIP_HUT", "BALLOON_HUT")
 
             ALACNtoSIMPLE = Script
         Catch

@@ -53,6 +53,8 @@ Partial Module Codesetup
             NewScript = Replace(NewScript, vbCr, " ") 'Converteer enters in spaties
             NewScript = Replace(NewScript, vbLf, " ") 'Converteer enters in spaties
             NewScript = Replace(NewScript, vbTab, " ") 'Converteer tabs in spaties
+            ' The last word also needs a space after it to be taken as a word.
+            NewScript = NewScript & " "
             'Zet alle commands binnen '' onder elkaar
             NumCIS = 0
             ReDim CIS(100)

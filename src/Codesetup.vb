@@ -67,13 +67,13 @@ Partial Module Codesetup
         If NumEW < ExpNum Then ReDim Preserve ExpWeb(ExpNum) : NumEW = ExpNum
         ' The count is raised before the two ReDim Preserve calls, so each entry's lists are
         ' 1-based and slot 0 is never filled.
-        ExpWeb(NumEW).NumExpCom = ExpWeb(NumEW).NumExpCom + 1
+        ExpWeb(ExpNum).NumExpCom = ExpWeb(ExpNum).NumExpCom + 1
         ' ExpCom and NextExp are resized to the same count every time, so a command and its
         ' follow-up list share one index.
-        ReDim Preserve ExpWeb(NumEW).ExpCom(ExpWeb(NumEW).NumExpCom)
-        ReDim Preserve ExpWeb(NumEW).NextExp(ExpWeb(NumEW).NumExpCom)
-        ExpWeb(NumEW).ExpCom(ExpWeb(NumEW).NumExpCom) = ExpCom
-        ExpWeb(NumEW).NextExp(ExpWeb(NumEW).NumExpCom) = NextExp
+        ReDim Preserve ExpWeb(ExpNum).ExpCom(ExpWeb(ExpNum).NumExpCom)
+        ReDim Preserve ExpWeb(ExpNum).NextExp(ExpWeb(ExpNum).NumExpCom)
+        ExpWeb(ExpNum).ExpCom(ExpWeb(ExpNum).NumExpCom) = ExpCom
+        ExpWeb(ExpNum).NextExp(ExpWeb(ExpNum).NumExpCom) = NextExp
     End Sub
     ''' <summary>
     ''' Reads the Pairs table, so it only finds STATE_ names that Add_Pair has already added.

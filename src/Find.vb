@@ -60,10 +60,12 @@ Public Class Find
         Dim frmEdit As frmScript
 
         frmEdit = frmMain.ActiveMdiChild
-        If chkCase.Checked And chkWord.Checked = False Then Find = frmEdit.txtScript.Find(txtFind.Text, frmEdit.txtScript.SelectionStart + frmEdit.txtScript.SelectionLength, RichTextBoxFinds.MatchCase)
-        If chkCase.Checked And chkWord.Checked = True Then Find = frmEdit.txtScript.Find(txtFind.Text, frmEdit.txtScript.SelectionStart + frmEdit.txtScript.SelectionLength, RichTextBoxFinds.MatchCase Or RichTextBoxFinds.WholeWord)
-        If chkCase.Checked = False And chkWord.Checked = True Then Find = frmEdit.txtScript.Find(txtFind.Text, frmEdit.txtScript.SelectionStart + frmEdit.txtScript.SelectionLength, RichTextBoxFinds.WholeWord)
-        If chkCase.Checked = False And chkWord.Checked = False Then Find = frmEdit.txtScript.Find(txtFind.Text, frmEdit.txtScript.SelectionStart + frmEdit.txtScript.SelectionLength, RichTextBoxFinds.None)
+        ' The search starts at the selection, so a match that Find Next selected is the one
+        ' replaced.
+        If chkCase.Checked And chkWord.Checked = False Then Find = frmEdit.txtScript.Find(txtFind.Text, frmEdit.txtScript.SelectionStart, RichTextBoxFinds.MatchCase)
+        If chkCase.Checked And chkWord.Checked = True Then Find = frmEdit.txtScript.Find(txtFind.Text, frmEdit.txtScript.SelectionStart, RichTextBoxFinds.MatchCase Or RichTextBoxFinds.WholeWord)
+        If chkCase.Checked = False And chkWord.Checked = True Then Find = frmEdit.txtScript.Find(txtFind.Text, frmEdit.txtScript.SelectionStart, RichTextBoxFinds.WholeWord)
+        If chkCase.Checked = False And chkWord.Checked = False Then Find = frmEdit.txtScript.Find(txtFind.Text, frmEdit.txtScript.SelectionStart, RichTextBoxFinds.None)
         If Find <> -1 Then frmEdit.txtScript.Select(Find, txtFind.Text.Length)
         If Find = -1 Then
             MsgBox("Search text not found!", MsgBoxStyle.Exclamation)
@@ -80,6 +82,8 @@ Public Class Find
         Dim frmEdit As frmScript
 
         frmEdit = frmMain.ActiveMdiChild
+        ' The search starts at the top, so matches before the caret are replaced too.
+        frmEdit.txtScript.Select(0, 0)
         ' Only a failed search ends this loop.
         While 1 <> 0
             If chkCase.Checked And chkWord.Checked = False Then Find = frmEdit.txtScript.Find(txtFind.Text, frmEdit.txtScript.SelectionStart + frmEdit.txtScript.SelectionLength, RichTextBoxFinds.MatchCase)

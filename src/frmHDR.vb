@@ -65,6 +65,8 @@ Public Class frmHDR
                 FileClose(2)
                 MsgBox("Invalid File! Size mismatch!", MsgBoxStyle.Critical)
                 Me.Text = "Header Viewer"
+                ' The buffer was cleared above, so no header is loaded any more.
+                firstClick = False
                 Exit Sub
             Else
                 ' Any error while opening or reading the matching .dat jumps straight to reading
@@ -82,7 +84,8 @@ Public Class frmHDR
                 FileGet(3, Map)
                 FileClose(3)
             End If
-lol:        FileGet(2, hfile)
+lol:        FileClose(3)
+            FileGet(2, hfile)
 
             ' Mid is 1-based, so position 89 is file offset 88. Position 89 holds the player
             ' count; 90, 91 and 92 hold the red, yellow and green scripts.
@@ -133,7 +136,7 @@ lol:        FileGet(2, hfile)
         Dim result As DialogResult
         Dim OpenFile As New SaveFileDialog
         OpenFile.Filter = OpenFileDlg.Filter
-        OpenFile.InitialDirectory = OpenFileDlg.FileName
+        OpenFile.InitialDirectory = IO.Path.GetDirectoryName(OpenFileDlg.FileName)
         result = OpenFile.ShowDialog()
         If result = DialogResult.OK Then
             FileOpen(2, OpenFile.FileName, OpenMode.Binary)
@@ -143,8 +146,11 @@ lol:        FileGet(2, hfile)
             Mid(hfile, 91, 1) = Chr(CInt(tb2.Text))
             Mid(hfile, 92, 1) = Chr(CInt(tb3.Text))
             Mid(hfile, 89, 1) = Chr(CInt(tb5.Text))
-            ' The whole 616-character buffer is written from position 1. Only positions 89 to 92
-            ' differ from what was loaded.
+            ' The markers go back in the order they were read, X then Y from position 101.
+            For i = 0 To 511
+                Mid(hfile, 101 + i, 1) = Chr(Marker(i \ 2, i Mod 2))
+            Next
+            ' The whole 616-character buffer is written from position 1.
             FilePut(2, hfile, 1)
 
             FileClose(2)
@@ -210,7 +216,8 @@ lol:        FileGet(2, hfile)
 
     Private Sub lstMarkers_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstMarkers.SelectedIndexChanged
         ' NoChange stops the txtX and txtY TextChanged handlers from writing back to Marker and
-        ' rebuilding the list while the boxes are filled.
+        ' rebuilding the list while the boxes are filled. Clearing the list leaves no marker.
+        If lstMarkers.SelectedIndex = -1 Then Exit Sub
         NoChange = True
         txtX.Text = Marker(lstMarkers.SelectedIndex, 0)
         txtY.Text = Marker(lstMarkers.SelectedIndex, 1)
@@ -253,6 +260,7 @@ lol:        FileGet(2, hfile)
 
     Private Sub txtY_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtY.KeyPress
         'keypresses
+        If e.KeyChar = Chr(8) Or e.KeyChar = Chr(127) Then Exit Sub
         If Not IsNumeric(e.KeyChar) Then
             e.KeyChar = Chr(0)
         End If

@@ -82,7 +82,7 @@ Partial Public Class frmMain
                 FileGet(1, WinScriptLang)
                 FileClose(1)
 
-                If WinScriptLang <> 12 Then MsgBox("This is not a script file!", vbCritical)
+                If WinScriptLang <> 12 Then MsgBox("This is not a script file!", vbCritical) : Exit Sub
 
                 SaveCode = ""
                 Temp = ""
@@ -160,7 +160,7 @@ Partial Public Class frmMain
                 ' timesthrough starts at 1 and grows by 2 before each read, so the first pair read
                 ' is file bytes 3 and 4 (counting from 1). Each pair becomes a four-digit hex key,
                 ' e.g. bytes 0x0A 0x00 give "0A00".
-                For X = 1 To (fi.Length \ 2)
+                For X = 1 To (fi.Length \ 2) - 1
 
                     timesthrough = timesthrough + 2
                     bin1 = Hex(Asc(Mid$(SaveCode, timesthrough, 1)))
@@ -177,13 +177,14 @@ Partial Public Class frmMain
 
 
                     matchtext = bin1 & bin2
+                    ReplaceGame = matchtext
                     For Located = 0 To 264
                         If Codesetup.Pairs(Located).PairNum = matchtext Then
                             matchtext = Codesetup.Pairs(Located).Text
                             Exit For
                         End If
                     Next
-                    If ReplaceGame = matchtext Then MsgBox("Found unkown command: " & matchtext & Codesetup.LF & "Not fatal, recompiling won't be a problem!", MsgBoxStyle.Exclamation)
+                    If ReplaceGame = matchtext And Not matchtext.EndsWith("00") Then MsgBox("Found unkown command: " & matchtext & Codesetup.LF & "Not fatal, recompiling won't be a problem!", MsgBoxStyle.Exclamation)
 
                     ' A key ending in "00" is a variable reference, and its first byte indexes the
                     ' table. For example, "0500" reads VarV(5) and VarVID(5); kind 2 is looked up
@@ -220,6 +221,7 @@ Partial Public Class frmMain
                 Next
 
             Catch ex As Exception
+                FileClose(1)
                 MsgBox("Error opening script!", vbCritical)
                 Exit Sub
             End Try

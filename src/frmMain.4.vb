@@ -18,7 +18,7 @@ Partial Public Class frmMain
         Dim i2, i3 As Long
         ' The tokenizer cuts each word at the next space, so the text must end with a space or the
         ' last word would have no terminator. This also adds the space to the document itself.
-        If Not Mid$(Childform.txtScript.Text, Childform.txtScript.TextLength, 1) = " " Then Childform.txtScript.Text = Childform.txtScript.Text & " "
+        If Not Childform.txtScript.Text.EndsWith(" ") Then Childform.txtScript.Text = Childform.txtScript.Text & " "
         ' VarV, VarVID and VarRec are parallel arrays indexed by variable ID. They have 512 slots,
         ' and the table written at the end has the same 512 entries.
         ReDim VarV(511)

@@ -359,10 +359,9 @@ Finish:
         X = Childform.txtScript.Left + aPoint.X
         Childform.lstItems.Items.Clear() : Childform.lstItems.Tag = 0
         If Childform.WinScriptLang = 0 Then VarPrefix = "VAR_" Else VarPrefix = "$"
-        ' Only numbers 0 to 255 are searched. InStr matches substrings, so "$1" is listed whenever
-        ' "$12" appears in the text.
+        ' Only numbers 0 to 255 are searched, each one not followed by another digit.
         For i = 0 To 255
-            If InStr(Childform.txtScript.Text, VarPrefix & i) Then
+            If System.Text.RegularExpressions.Regex.IsMatch(Childform.txtScript.Text, System.Text.RegularExpressions.Regex.Escape(VarPrefix & i) & "(?!\d)") Then
                 Childform.lstItems.Items.Add(VarPrefix & i)
             End If
         Next

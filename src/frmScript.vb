@@ -336,7 +336,7 @@ showintelliitems:
 
     Sub Colour_Text()
         Changed = True
-        If txtScript.SelectionStart = 0 Then Exit Sub
+        If txtScript.SelectionStart = 0 Then Changed = False : Exit Sub
         Dim Pos, Caret As Integer
         Pos = txtScript.Text.LastIndexOf(vbLf, txtScript.SelectionStart - 1) + 1
         Caret = txtScript.Text.IndexOf(vbLf, Pos)

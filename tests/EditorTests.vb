@@ -90,6 +90,11 @@ Public Class EditorTests
                    Assert.StartsWith("INCREMENT (Variable) (Value)", TipText(Script))
                    Box.Select(0, 0)
                    Assert.Equal("", TipText(Script))
+                   ' Deleting the first character leaves the caret at the start; tips go on working.
+                   Ui.Raise(Box, "OnKeyDown", New KeyEventArgs(Keys.Back))
+                   Box.Select(0, 1) : Box.SelectedText = ""
+                   Box.Select(Box.Text.IndexOf("VAR_1"), 0)
+                   Assert.StartsWith("INCREMENT (Variable) (Value)", TipText(Script))
                    Box.Select(Box.TextLength, 0)
                    Assert.True(Script.lstItems.Visible)
                    Script.lstItems.SelectedItem = "STATE_TRAIN_PEOPLE"
@@ -174,6 +179,12 @@ Public Class EditorTests
                    Finder.chkWord.Checked = True
                    Finder.txtReplace.Text = "OFF"
                    Box.Select(0, 0)
+                   ' Replace takes the match that Find Next selected.
+                   Finder.cmdFind.PerformClick()
+                   Finder.cmdReplace.PerformClick()
+                   Assert.Equal("DO OFF on DONE ON", Box.Text)
+                   ' Replace All also takes the matches before the caret.
+                   Finder.cmdFind.PerformClick()
                    Finder.cmdReplaceAll.PerformClick()
                    Assert.Equal("DO OFF OFF DONE OFF", Box.Text)
                    Assert.Equal("Replace Action Complete!", Ui.Messages.Last())

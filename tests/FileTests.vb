@@ -30,10 +30,15 @@ Public Class FileTests
         Ui.Run(Sub()
                    Dim Main = Ui.Editor()
                    Dim Script As Scripter.frmScript = Ui.NewScript(Main)
+                   ' An empty script compiles too.
+                   Script.txtScript.Text = ""
+                   Dim Empty As String = Ui.TempFile("cpscr003.dat")
+                   Script.Tag = Empty
+                   Main.SaveToolStripMenuItem.PerformClick()
                    Script.txtScript.Text = Source
                    Script.Tag = Dat
                    Main.SaveToolStripMenuItem.PerformClick()
-                   Assert.Equal("'" & Dat & "' was compiled successfully!", Ui.Messages.Single())
+                   Assert.Equal({"'" & Empty & "' was compiled successfully!", "'" & Dat & "' was compiled successfully!"}, Ui.Messages.ToArray())
                    Ui.CloseEditor()
                End Sub)
         Dim Bytes As Byte() = File.ReadAllBytes(Dat)

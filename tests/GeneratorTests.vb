@@ -100,6 +100,12 @@ Public Class GeneratorTests
                    Drop(Link, Alpha.Nodes(0), 0)
                    Assert.Equal(1, Tree.TopNode.Nodes.Count)
                    Assert.Equal("new_link", Alpha.Nodes(0).Nodes(0).Text)
+                   ' A sibling whose name begins with the dragged page's name takes it.
+                   Tree.SelectedNode = Tree.TopNode
+                   Part(Of Button)(Pages, "btn_new").PerformClick()
+                   Tree.TopNode.Nodes(1).Text = "Alpha page"
+                   Drop(Alpha, Tree.TopNode.Nodes(1), 0)
+                   Assert.Equal("Start\Alpha page\Alpha", Tree.TopNode.Nodes.Cast(Of TreeNode)().Single().Nodes(0).FullPath)
                    Pages.Close()
                End Sub)
     End Sub
@@ -131,7 +137,7 @@ Public Class GeneratorTests
     <Fact>
     Public Sub GeneratePagesFillsTheTemplate()
         Dim Template As String = Ui.TempFile("template.htm")
-        File.WriteAllText(Template, "<h1><<scripter_question>></h1>" & vbLf & "<p><<scripter_answer>><br></p>" & vbLf)
+        File.WriteAllText(Template, "<h1><<scripter_question>></h1>" & vbLf & "<p><<scripter_answer>><br></p>" & vbLf & String.Concat(Enumerable.Repeat("<!-- a long template -->" & vbLf, 600)))
         Dim Folder As String = Path.GetDirectoryName(Template)
         Dim Was As String = Directory.GetCurrentDirectory()
         Ui.Run(Sub()
@@ -154,6 +160,57 @@ Public Class GeneratorTests
         Assert.Contains("<a href=" & Path.GetFileName(Alpha) & ">Alpha</a><br>", Top)
         Dim Beta As String = File.ReadAllText(Directory.GetFiles(Folder, "scripter_Beta*.htm").Single())
         Assert.Contains("<a href=scriptertop_Start.htm>Back to Top Page</a>", Beta)
+    End Sub
+
+    <Fact>
+    Public Sub ScrolledTreeSavesOpensGeneratesAndKeepsItsTopPage()
+        Dim Scp As String = Ui.TempFile("long.scp")
+        Dim Template As String = Path.Combine(Path.GetDirectoryName(Scp), "template.htm")
+        File.WriteAllText(Template, "<p><<scripter_answer>></p>" & vbLf)
+        Dim Was As String = Directory.GetCurrentDirectory()
+        Ui.Run(Sub()
+                   Dim Pages = Generator()
+                   Dim Tree = Part(Of TreeView)(Pages, "tre_pages")
+                   ' Forty pages under the top one, and a last page under each of the last two.
+                   For n As Integer = 1 To 40
+                       Part(Of Button)(Pages, "btn_new").PerformClick()
+                   Next
+                   For Each Page In {Tree.Nodes(0).Nodes(38), Tree.Nodes(0).Nodes(39)}
+                       Tree.SelectedNode = Page
+                       Part(Of Button)(Pages, "btn_new").PerformClick()
+                       Tree.SelectedNode = Page.Nodes(0)
+                       Part(Of CheckBox)(Pages, "chk_last").Checked = True
+                   Next
+                   Tree.SelectedNode = Tree.Nodes(0)
+                   Tree.Nodes(0).LastNode.LastNode.EnsureVisible()
+                   Assert.NotSame(Tree.Nodes(0), Tree.TopNode)
+                   Part(Of Button)(Pages, "btn_delete").PerformClick()
+                   Assert.Equal("You cannot delete the top page of the tree.", Ui.Messages.Single())
+                   Tree.Nodes(0).LastNode.LastNode.EnsureVisible()
+                   Ui.FileNames.Enqueue(Scp)
+                   Menu(Pages, "Save Script")
+                   Pages.Close()
+                   Pages = Generator()
+                   Tree = Part(Of TreeView)(Pages, "tre_pages")
+                   Ui.FileNames.Enqueue(Scp)
+                   Menu(Pages, "Open Script")
+                   Assert.Equal(1, Tree.Nodes.Count)
+                   Assert.Equal(40, Tree.Nodes(0).Nodes.Count)
+                   Assert.Equal({"Start\new_page\new_page", "Start\new_page\new_page"}, {Tree.Nodes(0).Nodes(38).Nodes(0).FullPath, Tree.Nodes(0).Nodes(39).Nodes(0).FullPath})
+                   Directory.SetCurrentDirectory(Path.GetDirectoryName(Scp))
+                   Try
+                       Ui.FileNames.Enqueue(Template)
+                       Menu(Pages, "Generate Pages")
+                   Finally
+                       Directory.SetCurrentDirectory(Was)
+                   End Try
+                   Pages.Close()
+               End Sub)
+        Dim Folder As String = Path.GetDirectoryName(Scp)
+        Assert.Equal(43, File.ReadAllLines(Scp).Length \ 3)
+        Assert.Equal({"scriptertop_Start.htm"}, Directory.GetFiles(Folder, "scriptertop_*.htm").Select(Function(f) Path.GetFileName(f)))
+        Assert.Equal(42, Directory.GetFiles(Folder, "scripter_*.htm").Length)
+        Assert.All(Directory.GetFiles(Folder, "scripter_*.htm").Where(Function(f) File.ReadAllText(f).Contains("Back to Top")), Sub(f) Assert.Contains("scriptertop_Start.htm", File.ReadAllText(f)))
     End Sub
 
     <Fact>

@@ -46,26 +46,31 @@ Public Class HeaderTests
                End Sub)
         Dim Bytes As Byte() = File.ReadAllBytes(Saved)
         Assert.Equal(616, Bytes.Length)
-        Assert.Equal({2, 0, 255, 7, 0, 10, 20}, {Bytes(88), Bytes(89), Bytes(90), Bytes(91), Bytes(92), Bytes(100), Bytes(101)}.Select(Function(b) CInt(b)).ToArray())
+        Assert.Equal({2, 0, 255, 7, 0, 10, 20, 99, 40}, {Bytes(88), Bytes(89), Bytes(90), Bytes(91), Bytes(92), Bytes(100), Bytes(101), Bytes(102), Bytes(103)}.Select(Function(b) CInt(b)).ToArray())
     End Sub
 
     <Fact>
     Public Sub HeaderOfAnotherSizeIsRefused()
         Dim Wrong As String = Ui.TempFile("levl2003.hdr")
         File.WriteAllBytes(Wrong, New Byte(99) {})
+        Dim Loaded As String = Header()
         Ui.Run(Sub()
                    Dim Main = Ui.Editor()
+                   Ui.FileNames.Enqueue(Loaded)
                    Ui.FileNames.Enqueue(Wrong)
                    Ui.OnForm = Sub(Shown)
                                    Dim Viewer = TryCast(Shown, Scripter.frmHDR)
                                    If Viewer Is Nothing OrElse Ui.FileNames.Count = 0 Then Exit Sub
+                                   ' The header that was loaded before is gone, so nothing is saved.
                                    Viewer.BeginInvoke(Sub()
                                                           Viewer.Button1.PerformClick()
+                                                          Viewer.Button1.PerformClick()
+                                                          Viewer.Button2.PerformClick()
                                                           Viewer.Button4.PerformClick()
                                                       End Sub)
                                End Sub
                    Main.HeaderFileToolStripMenuItem.PerformClick()
-                   Assert.Equal("Invalid File! Size mismatch!", Ui.Messages.Single())
+                   Assert.Equal({"Invalid File! Size mismatch!", "Error! File not open!"}, Ui.Messages.ToArray())
                    Ui.CloseEditor()
                End Sub)
     End Sub

@@ -40,6 +40,15 @@ Public Class ToolsTests
                    Assert.Equal(Broken, Script.txtScript.Text)
                    Assert.Equal(0, Script.WinScriptLang)
                    Assert.Equal("IF BOTH = VAR_1" & vbLf, Script.txtScript.SelectedText)
+                   ' The game's IF takes two conditions, so a third is reported, not dropped.
+                   For Each Line In {"IF ( $1 == 1 && $2 == 2 && $3 == 3 )", "IF $1 = 1 AND $2 = 2 AND $3 = 3 THEN"}
+                       Script.WinScriptLang = If(Line.EndsWith("THEN"), 2, 1)
+                       Script.txtScript.Text = "START_SCRIPT" & vbLf & "{" & vbLf & vbTab & Line & vbLf & "}"
+                       Main.WildmanScriptingToolStripMenuItem.PerformClick()
+                       Assert.Equal("IF Statment could not be converted!", Ui.Messages.Last())
+                       Assert.Equal(Line & vbLf, Script.txtScript.SelectedText)
+                   Next
+                   Assert.Equal(3, Ui.Messages.Count)
                    Ui.CloseEditor()
                End Sub)
     End Sub
@@ -86,6 +95,12 @@ Public Class ToolsTests
                    Main.ScriptCheckerToolStripMenuItem.PerformClick()
                    Assert.StartsWith("Wrong expectation: " & vbCrLf & "In script: }SCRIPT" & vbCrLf & "Expected: ELSE ENDIF", Ui.Messages(1))
                    Assert.Equal({Script.txtScript.TextLength - 11, 1}, {Script.txtScript.SelectionStart, Script.txtScript.SelectionLength})
+                   ' Without the script's closing brace, ENDSCRIPT, the last word, is the unexpected one.
+                   Script.txtScript.Text = Template.Replace("}" & vbLf & "ENDSCRIPT", "ENDSCRIPT")
+                   Main.ScriptCheckerToolStripMenuItem.PerformClick()
+                   Assert.StartsWith("Wrong expectation: " & vbCrLf & "In script: ENDSCRIPT", Ui.Messages(2))
+                   Assert.Equal(Script.txtScript.TextLength - 9, Script.txtScript.SelectionStart)
+                   Assert.Equal("ENDSCRIPT", Script.txtScript.SelectedText)
                    Ui.CloseEditor()
                End Sub)
     End Sub

@@ -174,8 +174,11 @@ Public Class Form1
         If Dialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             tre_pages.Nodes.Clear()
             myStream = System.IO.File.OpenText(Dialog1.FileName)
-            readnode(myStream)
-            myStream.Close()
+            Try
+                readnode(myStream)
+            Finally
+                myStream.Close()
+            End Try
             myStream = Nothing
         End If
     End Sub
@@ -202,7 +205,7 @@ Public Class Form1
             tre_pages.TopNode.Tag = i
             tre_pages.SelectedNode = tre_pages.TopNode
         Else
-            tre_pages.SelectedNode = tre_pages.TopNode
+            tre_pages.SelectedNode = tre_pages.Nodes(0)
             ' Records were written parent-first, so a new node's parent is always the last child
             ' at each level. For depth 2 this makes one step from the top to its last child, then
             ' adds the node there.
@@ -232,14 +235,14 @@ Public Class Form1
         Dim myStream As System.IO.StreamReader
         Dim Dialog1 As New System.Windows.Forms.OpenFileDialog()
         Dim max As Integer
-        ' The template may hold at most 500 lines, because one more slot is needed for the Nothing
-        ' that ends the read loop.
-        Dim text(500) As String
+        ' The array grows by one slot per line read, and the last slot holds the Nothing that ends
+        ' the read loop.
+        Dim text(0) As String
 
         ' The same selection hop as in Menu_save, so the latest edits reach the tags before pages
         ' are built.
-        tre_pages.SelectedNode = tre_pages.TopNode.LastNode
-        tre_pages.SelectedNode = tre_pages.TopNode
+        tre_pages.SelectedNode = tre_pages.Nodes(0).LastNode
+        tre_pages.SelectedNode = tre_pages.Nodes(0)
 
         Dialog1.Filter = "web files (*.htm;*.html)|*.htm;*.html|All files (*.*)|*.*"
         Dialog1.FilterIndex = 1
@@ -252,12 +255,13 @@ Public Class Form1
             text(max) = myStream.ReadLine
             Do While Not text(max) Is Nothing
                 max = max + 1
+                ReDim Preserve text(max)
                 text(max) = myStream.ReadLine
             Loop
             ReDim Preserve text(max)
             myStream.Close()
             myStream = Nothing
-            tre_pages.SelectedNode = tre_pages.TopNode
+            tre_pages.SelectedNode = tre_pages.Nodes(0)
             'send to the recursive calling routine
             genpages(text)
             MsgBox("Finished.")
@@ -296,7 +300,7 @@ Public Class Form1
         fname = "scripter_" & pn
         ' The top page is generated first, so tnod is set before any last page needs to link back
         ' to it.
-        If tre_pages.SelectedNode Is tre_pages.TopNode Then
+        If tre_pages.SelectedNode Is tre_pages.Nodes(0) Then
             tnod = pn
             fname = "scriptertop_" & pn
             sname = ""
@@ -374,8 +378,8 @@ Public Class Form1
         ' Moving to another node first makes sure BeforeSelect fires even when the top page is
         ' already selected. That copies the editor fields into the current node's tag before it is
         ' written.
-        tre_pages.SelectedNode = tre_pages.TopNode.LastNode
-        tre_pages.SelectedNode = tre_pages.TopNode
+        tre_pages.SelectedNode = tre_pages.Nodes(0).LastNode
+        tre_pages.SelectedNode = tre_pages.Nodes(0)
         ' A count of 1 means the tree holds only the top page.
         If tre_pages.GetNodeCount(True) = 1 Then
             MsgBox("You need to have atleast one child page.", , "Save script")
@@ -433,7 +437,7 @@ Public Class Form1
     End Sub
 
     Private Sub btn_delete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_delete.Click
-        If tre_pages.SelectedNode Is tre_pages.TopNode Then
+        If tre_pages.SelectedNode Is tre_pages.Nodes(0) Then
             MsgBox("You cannot delete the top page of the tree.")
         Else
             tre_pages.SelectedNode.Remove()
@@ -441,7 +445,7 @@ Public Class Form1
     End Sub
 
     Private Sub btn_delpage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_delpage.Click
-        If tre_pages.SelectedNode Is tre_pages.TopNode Then
+        If tre_pages.SelectedNode Is tre_pages.Nodes(0) Then
             MsgBox("You cannot delete the top page of the tree.")
         Else
             Dim aNode As TreeNode
@@ -491,9 +495,9 @@ Public Class Form1
         If destinationNode Is Nothing Then
             Exit Sub
         End If
-        ' Dropping a node onto itself or onto one of its descendants is refused. The test is a
-        ' substring match on full paths.
-        If InStr(destinationNode.FullPath, aNode.FullPath) <> 0 Then
+        ' Dropping a node onto itself or onto one of its descendants is refused: the target's full
+        ' path starts with the dragged node's full path and a separator.
+        If InStr(destinationNode.FullPath & "\", aNode.FullPath & "\") = 1 Then
             Exit Sub
         End If
 
