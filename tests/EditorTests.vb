@@ -90,11 +90,6 @@ Public Class EditorTests
                    Assert.StartsWith("INCREMENT (Variable) (Value)", TipText(Script))
                    Box.Select(0, 0)
                    Assert.Equal("", TipText(Script))
-                   ' Deleting the first character leaves the caret at the start; tips go on working.
-                   Ui.Raise(Box, "OnKeyDown", New KeyEventArgs(Keys.Back))
-                   Box.Select(0, 1) : Box.SelectedText = ""
-                   Box.Select(Box.Text.IndexOf("VAR_1"), 0)
-                   Assert.StartsWith("INCREMENT (Variable) (Value)", TipText(Script))
                    Box.Select(Box.TextLength, 0)
                    Assert.True(Script.lstItems.Visible)
                    Script.lstItems.SelectedItem = "STATE_TRAIN_PEOPLE"

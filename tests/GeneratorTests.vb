@@ -12,6 +12,18 @@ Public Class GeneratorTests
         Pages.Menu.MenuItems.Cast(Of MenuItem)().SelectMany(Function(m) m.MenuItems.Cast(Of MenuItem)()).First(Function(m) m.Text = Text).PerformClick()
     End Sub
 
+    ''' <summary>Generate Pages with this template; the pages go into its folder.</summary>
+    Private Sub Generate(ByVal Pages As Form, ByVal Template As String)
+        Dim Was As String = Directory.GetCurrentDirectory()
+        Directory.SetCurrentDirectory(Path.GetDirectoryName(Template))
+        Try
+            Ui.FileNames.Enqueue(Template)
+            Menu(Pages, "Generate Pages")
+        Finally
+            Directory.SetCurrentDirectory(Was)
+        End Try
+    End Sub
+
     Private Function Generator() As Form1
         Dim Pages As New Form1()
         Pages.Show()
@@ -139,17 +151,10 @@ Public Class GeneratorTests
         Dim Template As String = Ui.TempFile("template.htm")
         File.WriteAllText(Template, "<h1><<scripter_question>></h1>" & vbLf & "<p><<scripter_answer>><br></p>" & vbLf & String.Concat(Enumerable.Repeat("<!-- a long template -->" & vbLf, 600)))
         Dim Folder As String = Path.GetDirectoryName(Template)
-        Dim Was As String = Directory.GetCurrentDirectory()
         Ui.Run(Sub()
                    Dim Pages = Generator()
                    Fill(Pages)
-                   Directory.SetCurrentDirectory(Folder)
-                   Try
-                       Ui.FileNames.Enqueue(Template)
-                       Menu(Pages, "Generate Pages")
-                   Finally
-                       Directory.SetCurrentDirectory(Was)
-                   End Try
+                   Generate(Pages, Template)
                    Assert.Equal("Finished.", Ui.Messages.Single())
                    Pages.Close()
                End Sub)
@@ -167,7 +172,6 @@ Public Class GeneratorTests
         Dim Scp As String = Ui.TempFile("long.scp")
         Dim Template As String = Path.Combine(Path.GetDirectoryName(Scp), "template.htm")
         File.WriteAllText(Template, "<p><<scripter_answer>></p>" & vbLf)
-        Dim Was As String = Directory.GetCurrentDirectory()
         Ui.Run(Sub()
                    Dim Pages = Generator()
                    Dim Tree = Part(Of TreeView)(Pages, "tre_pages")
@@ -197,13 +201,7 @@ Public Class GeneratorTests
                    Assert.Equal(1, Tree.Nodes.Count)
                    Assert.Equal(40, Tree.Nodes(0).Nodes.Count)
                    Assert.Equal({"Start\new_page\new_page", "Start\new_page\new_page"}, {Tree.Nodes(0).Nodes(38).Nodes(0).FullPath, Tree.Nodes(0).Nodes(39).Nodes(0).FullPath})
-                   Directory.SetCurrentDirectory(Path.GetDirectoryName(Scp))
-                   Try
-                       Ui.FileNames.Enqueue(Template)
-                       Menu(Pages, "Generate Pages")
-                   Finally
-                       Directory.SetCurrentDirectory(Was)
-                   End Try
+                   Generate(Pages, Template)
                    Pages.Close()
                End Sub)
         Dim Folder As String = Path.GetDirectoryName(Scp)
