@@ -131,7 +131,7 @@ Partial Module Codesetup
             ' receives.
             Return ALACNtoSIMPLE(WILDMANtoALACN(Script))
         ElseIf From = ScriptLangs.Simple And Too = ScriptLangs.Wildman Then 'Script needs to go from Simple to Wildman
-            ' An error marker from the first pass goes back as it is; the second would mark its numbers.
+            ' An error marker from the first pass goes back as it is; the second would put % before its numbers.
             Dim Alacn As String = SIMPLEtoALACN(Script)
             If Mid(Alacn, 1, 2) = Chr(3) & Chr(7) Then Return Alacn
             Return ALACNtoWILDMAN(Alacn)
