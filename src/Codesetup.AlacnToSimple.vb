@@ -13,13 +13,11 @@ Partial Module Codesetup
 
         ' Any parse error in the IF handling or the renaming ends up in the Catch block.
         Try
-            Dim TempScript As String
-
             Do
                 ' InStr is 1-based and returns 0 when no tab-then-"IF " is left, so a result of 1
                 ' ends the search; otherwise the +1 skips the tab and IFStart points at the "I".
                 ' Only IF lines preceded by a tab are found.
-                IFStart = InStr(LastIF + 1, Script, Chr(9) + "IF ") + 1
+                IFStart = InStr(LastIF + 1, Script, vbTab + "IF ") + 1
                 If IFStart <> 1 Then
                     LastIF = IFStart
                     ' Entries start at index 1, and the later loops also start at 1, so index 0 is
@@ -30,7 +28,7 @@ Partial Module Codesetup
                     ' Example: tab at 1 and "IF a == 1" at 2-10 with a line feed at 11 give
                     ' IFStart = 2 and IFEnd = 11, a 9-character slice without the line feed. With
                     ' no line feed after the last IF, the slice runs to the end of the script.
-                    IFEnd = Script.IndexOf(Chr(10), IFStart) + 1
+                    IFEnd = Script.IndexOf(ControlChars.Lf, IFStart) + 1
                     If IFEnd = 0 Then IFEnd = Script.Length + 1
                     IFLine(IFLine.GetUpperBound(0)) = Mid(Script, IFStart, IFEnd - IFStart)
                 Else
@@ -44,7 +42,7 @@ Partial Module Codesetup
             For i = 1 To IFLine.GetUpperBound(0)
                 ' Fresh two-slot arrays are made for each line. Slot 0 holds the first condition
                 ' and slot 1 holds the second.
-                Dim Bits(1), [Operator](1), ScriptVar(1) As String
+                Dim Variable(1), [Operator](1), Number(1) As String
 
                 OldIFLine(i) = IFLine(i)
                 ' This is recorded so the Catch block can report which line was being parsed.
@@ -63,55 +61,55 @@ Partial Module Codesetup
                     ' Each token is taken up to the next space, so every token, including the last
                     ' value, must be followed by a space. Without one, IndexOf returns -1 and
                     ' Substring throws into the Catch block.
-                    Bits(0) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
+                    Variable(0) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
 
-                    IFLine(i) = IFLine(i).Remove(0, Bits(0).Length)
+                    IFLine(i) = IFLine(i).Remove(0, Variable(0).Length)
                     IFLine(i) = LTrim(IFLine(i))
                     [Operator](0) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
 
                     IFLine(i) = IFLine(i).Remove(0, [Operator](0).Length)
                     IFLine(i) = LTrim(IFLine(i))
-                    ScriptVar(0) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
+                    Number(0) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
 
-                    IFLine(i) = IFLine(i).Remove(0, ScriptVar(0).Length)
+                    IFLine(i) = IFLine(i).Remove(0, Number(0).Length)
                     IFLine(i) = LTrim(IFLine(i))
                     ' This assumes "&&" comes directly after the first value, apart from spaces.
                     IFLine(i) = IFLine(i).Remove(0, 2)
                     IFLine(i) = LTrim(IFLine(i))
 
-                    Bits(1) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
+                    Variable(1) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
 
-                    IFLine(i) = IFLine(i).Remove(0, Bits(1).Length)
+                    IFLine(i) = IFLine(i).Remove(0, Variable(1).Length)
                     IFLine(i) = LTrim(IFLine(i))
 
                     [Operator](1) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
                     IFLine(i) = IFLine(i).Remove(0, [Operator](1).Length)
                     IFLine(i) = LTrim(IFLine(i))
                     ' Anything after the second value is not carried into the new line.
-                    ScriptVar(1) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
+                    Number(1) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
                     ' Only "==" is rewritten; every other operator is copied unchanged.
                     If [Operator](0) = "==" Then [Operator](0) = "="
                     If [Operator](1) = "==" Then [Operator](1) = "="
 
-                    CorrectIFLine(i) = "IF " + Bits(0) + " " + [Operator](0) + " " + ScriptVar(0) + " AND " + Bits(1) + " " + [Operator](1) + " " + ScriptVar(1) + " THEN"
+                    CorrectIFLine(i) = "IF " + Variable(0) + " " + [Operator](0) + " " + Number(0) + " AND " + Variable(1) + " " + [Operator](1) + " " + Number(1) + " THEN"
                 Else
                     If Mid(IFLine(i), 1, 2) = "IF" Then
                         IFLine(i) = IFLine(i).Remove(0, 4)
                         IFLine(i) = LTrim(IFLine(i))
 
-                        Bits(0) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
+                        Variable(0) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
 
-                        IFLine(i) = IFLine(i).Remove(0, Bits(0).Length)
+                        IFLine(i) = IFLine(i).Remove(0, Variable(0).Length)
                         IFLine(i) = LTrim(IFLine(i))
                         [Operator](0) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
 
                         IFLine(i) = IFLine(i).Remove(0, [Operator](0).Length)
                         IFLine(i) = LTrim(IFLine(i))
-                        ScriptVar(0) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
+                        Number(0) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
 
                         If [Operator](0) = "==" Then [Operator](0) = "="
 
-                        CorrectIFLine(i) = "IF " + Bits(0) + " " + [Operator](0) + " " + ScriptVar(0) + " THEN"
+                        CorrectIFLine(i) = "IF " + Variable(0) + " " + [Operator](0) + " " + Number(0) + " THEN"
                     End If
                 End If
             Next
@@ -125,8 +123,7 @@ Partial Module Codesetup
                 IFStart = InStr(Script, OldIFLine(i), CompareMethod.Binary) - 1
                 ' Example: old text found at 5 keeps characters 1-4, inserts the new line, and
                 ' resumes at 5 + the old length.
-                TempScript = Mid(Script, 1, IFStart) + CorrectIFLine(i) + Mid(Script, IFStart + OldIFLine(i).Length + 1)
-                Script = TempScript
+                Script = Mid(Script, 1, IFStart) + CorrectIFLine(i) + Mid(Script, IFStart + OldIFLine(i).Length + 1)
             Next
 
             ' Replace is case-sensitive and matches anywhere inside longer names, and each call

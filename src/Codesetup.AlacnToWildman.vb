@@ -9,9 +9,8 @@ Partial Module Codesetup
 
         Reset_Variables()
 
-        Dim Data1(), Data2() As String
-        Dim INTArry1() As String
-        Dim CopyString As String
+        Dim [Operator](), Number() As String
+        Dim Variable() As String
 
         Try
             'Precheck----------------------------------------------
@@ -20,13 +19,13 @@ Partial Module Codesetup
             Do 'Find next IF statement
                 ' InStr gives 0 when nothing is found, so the +1 makes 1 mean "none"; otherwise
                 ' IFStart points at the "I" just after the tab.
-                IFStart = InStr(LastIF + 1, Script, Chr(9) & "IF ") + 1
+                IFStart = InStr(LastIF + 1, Script, vbTab & "IF ") + 1
                 If IFStart <> 1 Then 'Did we find one?
                     LastIF = IFStart
                     ReDim Preserve IFLine(IFLine.GetUpperBound(0) + 1) 'Create a new entry in IFline()
                     ' IndexOf is zero-based, so +1 gives the 1-based position of the line feed and
                     ' the Mid length stops just before it.
-                    IFEnd = Script.IndexOf(Chr(10), IFStart) + 1 'Find end of IF line
+                    IFEnd = Script.IndexOf(ControlChars.Lf, IFStart) + 1 'Find end of IF line
                     If IFEnd = 0 Then IFEnd = Script.Length + 1
                     IFLine(IFLine.GetUpperBound(0)) = Mid$(Script, IFStart, IFEnd - IFStart)
                 Else
@@ -38,7 +37,7 @@ Partial Module Codesetup
             ReDim CorrectIFLine(IFLine.GetUpperBound(0))
 
             For i = 1 To IFLine.GetUpperBound(0)
-                ReDim INTArry1(1), Data1(1), Data2(1)
+                ReDim Variable(1), [Operator](1), Number(1)
                 OldIFLine(i) = IFLine(i)
                 ' Remembers which line is being parsed so the Catch can report that line.
                 whati = i
@@ -51,59 +50,58 @@ Partial Module Codesetup
 
                     ' After the first four characters, each condition is read as operand,
                     ' operator, operand and written operator first, so "x == 5" becomes "= x 5".
-                    INTArry1(0) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
-                    IFLine(i) = IFLine(i).Remove(0, INTArry1(0).Length)
+                    Variable(0) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
+                    IFLine(i) = IFLine(i).Remove(0, Variable(0).Length)
                     IFLine(i) = LTrim(IFLine(i))
 
-                    Data1(0) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
-                    IFLine(i) = IFLine(i).Remove(0, Data1(0).Length)
+                    [Operator](0) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
+                    IFLine(i) = IFLine(i).Remove(0, [Operator](0).Length)
                     IFLine(i) = LTrim(IFLine(i))
 
-                    Data2(0) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
-                    IFLine(i) = IFLine(i).Remove(0, Data2(0).Length)
+                    Number(0) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
+                    IFLine(i) = IFLine(i).Remove(0, Number(0).Length)
                     IFLine(i) = LTrim(IFLine(i))
 
                     ' Drops the "&&" between the two conditions.
                     IFLine(i) = IFLine(i).Remove(0, 2)
                     IFLine(i) = LTrim(IFLine(i))
 
-                    INTArry1(1) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
-                    IFLine(i) = IFLine(i).Remove(0, INTArry1(1).Length)
+                    Variable(1) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
+                    IFLine(i) = IFLine(i).Remove(0, Variable(1).Length)
                     IFLine(i) = LTrim(IFLine(i))
 
-                    Data1(1) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
-                    IFLine(i) = IFLine(i).Remove(0, Data1(1).Length)
+                    [Operator](1) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
+                    IFLine(i) = IFLine(i).Remove(0, [Operator](1).Length)
                     IFLine(i) = LTrim(IFLine(i))
 
                     ' Every token, the last included, must be followed by a space; otherwise
                     ' IndexOf gives -1, Substring throws and the Catch reports this line.
-                    Data2(1) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
-                    If Data1(0) = "==" Then Data1(0) = "="
-                    If Data1(1) = "==" Then Data1(1) = "="
-                    CorrectIFLine(i) = "IF BOTH " & Data1(0) & " " & INTArry1(0) & " " & Data2(0) & " " & Data1(1) & " " & INTArry1(1) & " " & Data2(1)
+                    Number(1) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
+                    If [Operator](0) = "==" Then [Operator](0) = "="
+                    If [Operator](1) = "==" Then [Operator](1) = "="
+                    CorrectIFLine(i) = "IF BOTH " & [Operator](0) & " " & Variable(0) & " " & Number(0) & " " & [Operator](1) & " " & Variable(1) & " " & Number(1)
                 ElseIf Mid(IFLine(i), 1, 2) = "IF" Then
                     IFLine(i) = IFLine(i).Remove(0, 4)
                     IFLine(i) = LTrim(IFLine(i))
 
-                    INTArry1(0) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
-                    IFLine(i) = IFLine(i).Remove(0, INTArry1(0).Length)
+                    Variable(0) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
+                    IFLine(i) = IFLine(i).Remove(0, Variable(0).Length)
                     IFLine(i) = LTrim(IFLine(i))
 
-                    Data1(0) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
-                    IFLine(i) = IFLine(i).Remove(0, Data1(0).Length)
+                    [Operator](0) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
+                    IFLine(i) = IFLine(i).Remove(0, [Operator](0).Length)
                     IFLine(i) = LTrim(IFLine(i))
 
-                    Data2(0) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
-                    If Data1(0) = "==" Then Data1(0) = "="
-                    CorrectIFLine(i) = "IF " & Data1(0) & " " & INTArry1(0) & " " & Data2(0)
+                    Number(0) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
+                    If [Operator](0) = "==" Then [Operator](0) = "="
+                    CorrectIFLine(i) = "IF " & [Operator](0) & " " & Variable(0) & " " & Number(0)
                 End If
             Next
 
             For i = 1 To IFLine.GetUpperBound(0)
                 'This part replaces the offending text strings
                 IFStart = InStr(Script, OldIFLine(i)) - 1
-                CopyString = Mid(Script, 1, IFStart) & CorrectIFLine(i) & Mid(Script, IFStart + OldIFLine(i).Length + 1)
-                Script = CopyString
+                Script = Mid(Script, 1, IFStart) & CorrectIFLine(i) & Mid(Script, IFStart + OldIFLine(i).Length + 1)
             Next
 
             ' Applies to the whole script, and only to digits directly after a space, so " 12"

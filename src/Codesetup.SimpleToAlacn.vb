@@ -10,11 +10,9 @@ Partial Module Codesetup
     Public Function SIMPLEtoALACN(ByVal Script As String)
         Reset_Variables()
 
-        Dim Tempstring As String
-
-        Dim group() As String
-        Dim oper() As String
-        Dim value() As String
+        Dim Variable() As String
+        Dim [Operator]() As String
+        Dim Number() As String
         Try
             Do
                 ' InStr is 1-based and returns 0 when nothing is found, so adding 1 makes "not
@@ -43,9 +41,9 @@ Partial Module Codesetup
             ReDim OldIFLine(IFLine.GetUpperBound(0))
             ReDim CorrectIFLine(IFLine.GetUpperBound(0))
             For LCV = 1 To IFLine.GetUpperBound(0)
-                ReDim oper(1)
-                ReDim value(1)
-                ReDim group(1)
+                ReDim [Operator](1)
+                ReDim Number(1)
+                ReDim Variable(1)
                 ' IFLine is consumed token by token below. The untouched copy is needed to find
                 ' the line in Script again and to report its position on failure.
                 OldIFLine(LCV) = IFLine(LCV) ' I backup the old line for later because I'm lazy
@@ -65,16 +63,16 @@ Partial Module Codesetup
                     ' Each token ends at the next space. A token with no space after it, including
                     ' the last value, makes IndexOf return -1, Substring throws, and the error
                     ' marker is returned.
-                    group(0) = IFLine(LCV).Substring(0, IFLine(LCV).IndexOf(" "))
-                    IFLine(LCV) = IFLine(LCV).Remove(0, group(0).Length)
+                    Variable(0) = IFLine(LCV).Substring(0, IFLine(LCV).IndexOf(" "))
+                    IFLine(LCV) = IFLine(LCV).Remove(0, Variable(0).Length)
                     IFLine(LCV) = LTrim(IFLine(LCV))
 
-                    oper(0) = IFLine(LCV).Substring(0, IFLine(LCV).IndexOf(" "))
-                    IFLine(LCV) = IFLine(LCV).Remove(0, oper(0).Length)
+                    [Operator](0) = IFLine(LCV).Substring(0, IFLine(LCV).IndexOf(" "))
+                    IFLine(LCV) = IFLine(LCV).Remove(0, [Operator](0).Length)
                     IFLine(LCV) = LTrim(IFLine(LCV))
 
-                    value(0) = IFLine(LCV).Substring(0, IFLine(LCV).IndexOf(" "))
-                    IFLine(LCV) = IFLine(LCV).Remove(0, value(0).Length)
+                    Number(0) = IFLine(LCV).Substring(0, IFLine(LCV).IndexOf(" "))
+                    IFLine(LCV) = IFLine(LCV).Remove(0, Number(0).Length)
                     IFLine(LCV) = LTrim(IFLine(LCV))
 
 
@@ -82,26 +80,26 @@ Partial Module Codesetup
                     IFLine(LCV) = IFLine(LCV).Remove(0, 3)
                     IFLine(LCV) = LTrim(IFLine(LCV))
 
-                    group(1) = IFLine(LCV).Substring(0, IFLine(LCV).IndexOf(" "))
-                    IFLine(LCV) = IFLine(LCV).Remove(0, group(1).Length)
+                    Variable(1) = IFLine(LCV).Substring(0, IFLine(LCV).IndexOf(" "))
+                    IFLine(LCV) = IFLine(LCV).Remove(0, Variable(1).Length)
                     IFLine(LCV) = LTrim(IFLine(LCV))
 
-                    oper(1) = IFLine(LCV).Substring(0, IFLine(LCV).IndexOf(" "))
-                    IFLine(LCV) = IFLine(LCV).Remove(0, oper(1).Length)
+                    [Operator](1) = IFLine(LCV).Substring(0, IFLine(LCV).IndexOf(" "))
+                    IFLine(LCV) = IFLine(LCV).Remove(0, [Operator](1).Length)
                     IFLine(LCV) = LTrim(IFLine(LCV))
 
-                    value(1) = IFLine(LCV).Substring(0, IFLine(LCV).IndexOf(" "))
+                    Number(1) = IFLine(LCV).Substring(0, IFLine(LCV).IndexOf(" "))
 
-                    If oper(0) = "=" Then
-                        oper(0) = "=="
+                    If [Operator](0) = "=" Then
+                        [Operator](0) = "=="
                     End If
 
-                    If oper(1) = "=" Then
-                        oper(1) = "=="
+                    If [Operator](1) = "=" Then
+                        [Operator](1) = "=="
                     End If
 
                     ' For example, "IF A = 1 AND B > 2 " becomes "IF ( A == 1 && B > 2 )".
-                    CorrectIFLine(LCV) = "IF ( " & group(0) & " " & oper(0) & " " & value(0) & " && " & group(1) & " " & oper(1) & " " & value(1) & " )"
+                    CorrectIFLine(LCV) = "IF ( " & Variable(0) & " " & [Operator](0) & " " & Number(0) & " && " & Variable(1) & " " & [Operator](1) & " " & Number(1) & " )"
 
 
                 ElseIf Mid(IFLine(LCV), 1, 2) = "IF" Then
@@ -110,25 +108,25 @@ Partial Module Codesetup
                     IFLine(LCV) = IFLine(LCV).Remove(0, 2)
                     IFLine(LCV) = LTrim(IFLine(LCV))
 
-                    group(0) = IFLine(LCV).Substring(0, IFLine(LCV).IndexOf(" "))
-                    IFLine(LCV) = IFLine(LCV).Remove(0, group(0).Length)
+                    Variable(0) = IFLine(LCV).Substring(0, IFLine(LCV).IndexOf(" "))
+                    IFLine(LCV) = IFLine(LCV).Remove(0, Variable(0).Length)
                     IFLine(LCV) = LTrim(IFLine(LCV))
 
-                    oper(0) = IFLine(LCV).Substring(0, IFLine(LCV).IndexOf(" "))
-                    IFLine(LCV) = IFLine(LCV).Remove(0, oper(0).Length)
+                    [Operator](0) = IFLine(LCV).Substring(0, IFLine(LCV).IndexOf(" "))
+                    IFLine(LCV) = IFLine(LCV).Remove(0, [Operator](0).Length)
                     IFLine(LCV) = LTrim(IFLine(LCV))
 
-                    value(0) = IFLine(LCV).Substring(0, IFLine(LCV).IndexOf(" "))
+                    Number(0) = IFLine(LCV).Substring(0, IFLine(LCV).IndexOf(" "))
 
 
-                    If oper(0) = "=" Then
-                        oper(0) = "=="
+                    If [Operator](0) = "=" Then
+                        [Operator](0) = "=="
                     End If
 
                     ' For example, "IF INT_M_PEOPLE > 5 " becomes "IF ( INT_M_PEOPLE > 5 )". The
                     ' rebuilt line puts a space after every token, so the space-terminated renames
                     ' below also match inside conditions.
-                    CorrectIFLine(LCV) = "IF ( " & group(0) & " " & oper(0) & " " & value(0) & " )"
+                    CorrectIFLine(LCV) = "IF ( " & Variable(0) & " " & [Operator](0) & " " & Number(0) & " )"
                 End If
             Next
 
@@ -138,8 +136,7 @@ Partial Module Codesetup
                 ' inserts the new line, and resumes at character 18. Identical IF lines are
                 ' handled in order, because each replacement removes the earlier match.
                 IFStart = InStr(Script, OldIFLine(LCV)) - 1
-                Tempstring = Mid(Script, 1, IFStart) & CorrectIFLine(LCV) & Mid(Script, IFStart + OldIFLine(LCV).Length + 1)
-                Script = Tempstring
+                Script = Mid(Script, 1, IFStart) & CorrectIFLine(LCV) & Mid(Script, IFStart + OldIFLine(LCV).Length + 1)
 
             Next
             '***Renaming***
@@ -372,7 +369,7 @@ Partial Module Codesetup
             ' The marker is Chr(3), Chr(7), then "~#~ ", the offset, and the line length, each
             ' number followed by a space. For example, a line found at position 41 with length 20
             ' gives "~#~ 40 20 " after the two control characters.
-            Return Chr(3) & Chr(7) & "~#~ " & CStr(IFStart) & " " & CStr(OldIFLine(LCV).Length) & " "
+            Return Chr(3) & Chr(7) & "~#~ " & IFStart & " " & OldIFLine(LCV).Length & " "
         End Try
 
     End Function

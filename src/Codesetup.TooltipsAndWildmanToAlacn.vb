@@ -198,11 +198,11 @@ Partial Module Codesetup
 
             For i = 1 To IFLine.GetUpperBound(0)
                 Dim Variable() As String
-                Dim Operator_Renamed() As String
+                Dim [Operator]() As String
                 Dim Number() As String
 
                 ReDim Variable(1)
-                ReDim Operator_Renamed(1)
+                ReDim [Operator](1)
                 ReDim Number(1)
 
                 OldIFLine(i) = IFLine(i)
@@ -220,8 +220,8 @@ Partial Module Codesetup
                     IFLine(i) = LTrim(IFLine(i))
                     ' Each token runs up to the next space. If a space is missing, IndexOf returns
                     ' -1, Substring throws, and the Catch reports this line.
-                    Operator_Renamed(0) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
-                    IFLine(i) = IFLine(i).Remove(0, Operator_Renamed(0).Length)
+                    [Operator](0) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
+                    IFLine(i) = IFLine(i).Remove(0, [Operator](0).Length)
                     IFLine(i) = LTrim(IFLine(i))
                     Variable(0) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
                     IFLine(i) = IFLine(i).Remove(0, Variable(0).Length)
@@ -229,8 +229,8 @@ Partial Module Codesetup
                     Number(0) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
                     IFLine(i) = IFLine(i).Remove(0, Number(0).Length)
                     IFLine(i) = LTrim(IFLine(i))
-                    Operator_Renamed(1) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
-                    IFLine(i) = IFLine(i).Remove(0, Operator_Renamed(1).Length)
+                    [Operator](1) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
+                    IFLine(i) = IFLine(i).Remove(0, [Operator](1).Length)
                     IFLine(i) = LTrim(IFLine(i))
                     Variable(1) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
                     IFLine(i) = IFLine(i).Remove(0, Variable(1).Length)
@@ -243,17 +243,17 @@ Partial Module Codesetup
                     Number(1) = RTrim(Number(1))
 
                     ' Only "=" is translated. Every other operator is copied as written.
-                    If Operator_Renamed(0) = "=" Then Operator_Renamed(0) = "=="
-                    If Operator_Renamed(1) = "=" Then Operator_Renamed(1) = "=="
-                    CorrectIFLine(i) = "IF ( " & Variable(0) & " " & Operator_Renamed(0) & " " & Number(0) & " && " & Variable(1) & " " & Operator_Renamed(1) & " " & Number(1) & " )"
+                    If [Operator](0) = "=" Then [Operator](0) = "=="
+                    If [Operator](1) = "=" Then [Operator](1) = "=="
+                    CorrectIFLine(i) = "IF ( " & Variable(0) & " " & [Operator](0) & " " & Number(0) & " && " & Variable(1) & " " & [Operator](1) & " " & Number(1) & " )"
                 ElseIf Mid(IFLine(i), 1, 2) = "IF" Then
                     ' Every collected line starts with "IF ", so this branch takes every line that
                     ' is not IF BOTH. Example: "IF > VAR_X 5" becomes "IF ( VAR_X > 5 )".
                     IFLine(i) = IFLine(i).Remove(0, 2)
                     IFLine(i) = LTrim(IFLine(i))
 
-                    Operator_Renamed(0) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
-                    IFLine(i) = IFLine(i).Remove(0, Operator_Renamed(0).Length)
+                    [Operator](0) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
+                    IFLine(i) = IFLine(i).Remove(0, [Operator](0).Length)
                     IFLine(i) = LTrim(IFLine(i))
 
                     Variable(0) = IFLine(i).Substring(0, IFLine(i).IndexOf(" "))
@@ -265,8 +265,8 @@ Partial Module Codesetup
 
                     Number(0) = RTrim(Number(0))
 
-                    If Operator_Renamed(0) = "=" Then Operator_Renamed(0) = "=="
-                    CorrectIFLine(i) = "IF ( " & Variable(0) & " " & Operator_Renamed(0) & " " & Number(0) & " )"
+                    If [Operator](0) = "=" Then [Operator](0) = "=="
+                    CorrectIFLine(i) = "IF ( " & Variable(0) & " " & [Operator](0) & " " & Number(0) & " )"
                 End If
             Next
 
@@ -276,8 +276,7 @@ Partial Module Codesetup
                 ' The 1-based position minus 1 is the number of characters before the line. If the
                 ' text is not found this is -1, and the Mid below throws into the Catch.
                 IFStart = InStr(Script, OldIFLine(i)) - 1
-                Dim Part As String = Mid(Script, 1, IFStart) & CorrectIFLine(i) & Mid(Script, IFStart + OldIFLine(i).Length + 1)
-                Script = Part
+                Script = Mid(Script, 1, IFStart) & CorrectIFLine(i) & Mid(Script, IFStart + OldIFLine(i).Length + 1)
             Next
 
             ' Renaming runs only after the IF rewrite, because OldIFLine holds the original text
