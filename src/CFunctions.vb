@@ -5,21 +5,16 @@ Module CFunctions
     Private Declare Sub CopyMemoryMKL Lib "Kernel32" Alias "RtlMoveMemory" (ByVal hDest As String, ByRef hSource As Integer, ByVal iBytes As Integer)
 
     Public Function MKL(ByRef Value As Integer) As String
-        Dim Dest As String
-        Dest = Space(4)
-        Dest = Chr(Value And 255) & Chr((Value >> 8) And 255) & Chr((Value >> 16) And 255) & Chr((Value >> 24) And 255)
-        MKL = Dest
+        MKL = Chr(Value And 255) & Chr((Value >> 8) And 255) & Chr((Value >> 16) And 255) & Chr((Value >> 24) And 255)
     End Function
     Public Function CVL(ByRef Argument As String) As Long
-        Dim Val As Integer = 0
         If Len(Argument) <> 4 Then
             ' Long.MinValue is the wrong-length sentinel, since no 4-byte Integer result can
             ' equal it.
             CVL = &H8000000000000000L
             Exit Function
         End If
-        Val = Asc(Mid(Argument, 1, 1)) Or Asc(Mid(Argument, 2, 1)) << 8 Or Asc(Mid(Argument, 3, 1)) << 16 Or Asc(Mid(Argument, 4, 1)) << 24
-        CVL = Val
+        CVL = Asc(Mid(Argument, 1, 1)) Or Asc(Mid(Argument, 2, 1)) << 8 Or Asc(Mid(Argument, 3, 1)) << 16 Or Asc(Mid(Argument, 4, 1)) << 24
     End Function
     Public Function Count_Chars(ByVal Text As String, ByVal Word As String) As Integer
         Dim count As Integer

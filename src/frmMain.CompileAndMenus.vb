@@ -8,7 +8,7 @@ Partial Public Class frmMain
     Public Sub Compile(ByVal Filename As String)
         CFunctions.Status("Compiling...")
         Childform = CType(ActiveMdiChild, frmScript)
-        Dim U, TempFilename, LineText, Temp As String
+        Dim U, PairText, LineText, Temp As String
         Dim LineID, TempID, ch, i, CheckID, TempID2 As Long
         Dim Num As Integer
         Dim PX As Object
@@ -26,7 +26,7 @@ Partial Public Class frmMain
         ReDim VarRec(511)
         LineText = ""
         U = ""
-        TempFilename = ""
+        PairText = ""
         TempID = 0
         Temp = ""
         TempID2 = 0
@@ -66,7 +66,7 @@ Partial Public Class frmMain
         ' spaces give empty tokens, which the length check skips.
         U = Replace(U, vbCr, " ")
         U = Replace(U, vbLf, " ")
-        U = Replace(U, Chr(9), " ")
+        U = Replace(U, vbTab, " ")
 
         ' The decompiler shows each EVERY number one higher than stored, so one is taken off
         ' here. A number that loses a digit is padded with a space, e.g. "%10 " gives "%9  ".
@@ -115,9 +115,9 @@ Partial Public Class frmMain
                     j = 0
                     ' Pairs has entries 0 to 164 and is compared without regard to case.
                     Do While j <= 164
-                        TempFilename = Pairs(j).Text
-                        If TempFilename.StartsWith(LF) Then TempFilename = Mid$(TempFilename, 3)
-                        If UCase$(TempFilename) = UCase$(LineText) Then
+                        PairText = Pairs(j).Text
+                        If PairText.StartsWith(LF) Then PairText = Mid$(PairText, 3)
+                        If UCase$(PairText) = UCase$(LineText) Then
                             Temp = Pairs(j).PairNum : Exit Do
                         End If
                         j = j + 1
@@ -206,7 +206,7 @@ Partial Public Class frmMain
             Do
                 i2 = VarV(j) : i3 = VarVID(j)
                 If NumVars - 1 < j Then i2 = 0 : i3 = 0
-                sw = sw & Cfunctions.MKL(i3) & Cfunctions.MKL(i2)
+                sw = sw & CFunctions.MKL(i3) & CFunctions.MKL(i2)
                 j = j + 1
             Loop While j <= 511
             ' The table is written after the tokens, so it overwrites any token bytes that reached
@@ -214,9 +214,9 @@ Partial Public Class frmMain
             FilePut(1, sw, 8193)
             FileClose(1)
             MsgBox("'" & Filename & "' was compiled successfully!", MsgBoxStyle.Information)
-            Cfunctions.Status("File Saved")
+            CFunctions.Status("File Saved")
         Catch
-            MsgBox("Compile Failed! : Unknown Error", MsgBoxStyle.Critical) : FileClose(1) : Cfunctions.Status("Compile Error!")
+            MsgBox("Compile Failed! : Unknown Error", MsgBoxStyle.Critical) : FileClose(1) : CFunctions.Status("Compile Error!")
         End Try
     End Sub
 
@@ -244,7 +244,7 @@ Partial Public Class frmMain
         VarRec(NumVars) = TXT : VarV(NumVars) = VarValue : VarVID(NumVars) = VarType : CreateNewVar = NumVars : NumVars = NumVars + 1
     End Function
 
-    Private Sub ExitToolsStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
+    Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
         ' Closing the main window asks each script once and ends the program; Mono's
         ' Application.Exit asks twice and then leaves the program running without a window.
         Me.Close()
@@ -314,11 +314,11 @@ Partial Public Class frmMain
             SimpleScriptingToolStripMenuItem.Enabled = True
             ScriptCheckerToolStripMenuItem.Enabled = True
             ' Only the values 0, 1 and 2 are named. Any other value leaves the label as it was.
-            If Childform.WinScriptLang = 0 Then
+            If Childform.WinScriptLang = ScriptLangs.Wildman Then
                 LangToolStripStatusLabel.Text = "Wildman Scripting" & Space(20)
-            ElseIf Childform.WinScriptLang = 1 Then
+            ElseIf Childform.WinScriptLang = ScriptLangs.Alacn Then
                 LangToolStripStatusLabel.Text = "Alacn Scripting" & Space(20)
-            ElseIf Childform.WinScriptLang = 2 Then
+            ElseIf Childform.WinScriptLang = ScriptLangs.Simple Then
                 LangToolStripStatusLabel.Text = "Simple Scripting" & Space(20)
             End If
         Else
@@ -376,7 +376,7 @@ Partial Public Class frmMain
         LayoutMdi(MdiLayout.Cascade)
     End Sub
 
-    Private Sub TileVerticleToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TileVerticalToolStripMenuItem.Click
+    Private Sub TileVerticalToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TileVerticalToolStripMenuItem.Click
         LayoutMdi(MdiLayout.TileVertical)
     End Sub
 
@@ -470,33 +470,33 @@ Partial Public Class frmMain
         ClipFade()
     End Sub
 
-    Private Sub FindToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FindToolStripMenuItem.Click
+    Private Sub FindToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FindToolStripMenuItem.Click
         Find.Show()
     End Sub
 
     Private Sub AlacnScriptingToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AlacnScriptingToolStripMenuItem.Click
         Childform = CType(ActiveMdiChild, frmScript)
         Dim N As String = CLanguage(Childform.txtScript.Text, Childform.WinScriptLang, ScriptLangs.Alacn)
-        Dim T As Integer
+        Dim SL As Integer
         If N = Nothing Then
         ElseIf N.Length < 5 Then
         ElseIf N.Substring(0, 5) = Chr(3) & Chr(7) & "~#~" Then
             ' Removes the 5 marker characters plus the one after them. A remainder of "120 4 ..."
             ' selects 5 characters starting at 120.
             N = N.Remove(0, 6)
-            T = N.Substring(0, N.IndexOf(" "))
-            N = N.Remove(0, T.ToString.Length)
+            SL = N.Substring(0, N.IndexOf(" "))
+            N = N.Remove(0, SL.ToString.Length)
             N = LTrim$(N)
-            Dim CountThing As Integer
-            CountThing = N.Substring(0, N.IndexOf(" "))
+            Dim EL As Integer
+            EL = N.Substring(0, N.IndexOf(" "))
             MsgBox("IF Statment could not be converted!", MsgBoxStyle.Exclamation)
-            Childform.txtScript.SelectionStart = T
-            Childform.txtScript.SelectionLength = CountThing + 1
+            Childform.txtScript.SelectionStart = SL
+            Childform.txtScript.SelectionLength = EL + 1
             Exit Sub
         End If
         Childform.txtScript.Text = N
         ' WinScriptLang 1 is the Alacn dialect, matching the label names used in ClipFade.
-        Childform.WinScriptLang = 1
+        Childform.WinScriptLang = ScriptLangs.Alacn
         WildmanScriptingToolStripMenuItem.Checked = False
         AlacnScriptingToolStripMenuItem.Checked = True
         SimpleScriptingToolStripMenuItem.Checked = False

@@ -67,14 +67,13 @@ Partial Public Class frmMain
             Dim bin2 As String
             Dim matchtext As String
             Dim a As String
-            Dim CheckHex As Long
-            Dim Temp As String
-            Dim ReplaceGameC As Long
-            Dim ReplaceGame As String
+            Dim VarValue As Long
+            Dim RefValue As Long
+            Dim PairKey As String
             Dim VarNumber As Long
 
             Try
-                Dim NumberOfVars As Long
+                Dim VarType As Long
                 Dim X As Long
                 Dim strLocation As String
 
@@ -85,16 +84,15 @@ Partial Public Class frmMain
                 If WinScriptLang <> 12 Then MsgBox("This is not a script file!", vbCritical) : Exit Sub
 
                 SaveCode = ""
-                Temp = ""
                 Located = 0
                 X = 0
                 bin1 = ""
                 bin2 = ""
                 matchtext = ""
-                CheckHex = 0
-                NumberOfVars = 0
+                VarValue = 0
+                VarType = 0
                 strLocation = ""
-                ReplaceGameC = 0
+                RefValue = 0
                 VarNumber = 0
                 ReDim VarV(0 To 511)
                 ReDim VarVID(0 To 511)
@@ -115,16 +113,16 @@ Partial Public Class frmMain
                 FileClose(1)
                 For X = 0 To 511
                     a = Mid$(SaveCode, (X * 8) + 1, 4)
-                    NumberOfVars = CVL(a)
+                    VarType = CVL(a)
                     a = Mid$(SaveCode, (X * 8) + 5, 4)
-                    CheckHex = CVL(a)
-                    VarV(X) = CheckHex
-                    VarVID(X) = NumberOfVars
+                    VarValue = CVL(a)
+                    VarV(X) = VarValue
+                    VarVID(X) = VarType
 
                     ' Values of 1000 (&H3E8) or more are looked up by name as "INT_n". If no name
                     ' matches, "INT_n" is kept. Smaller values are shown as plain numbers.
-                    If CheckHex >= &H3E8 Then
-                        matchtext = "INT_" & CheckHex
+                    If VarValue >= &H3E8 Then
+                        matchtext = "INT_" & VarValue
                         For Located = 0 To 261
                             If Codesetup.Vars(Located).VarNum = matchtext Then
                                 matchtext = Codesetup.Vars(Located).Text
@@ -134,10 +132,10 @@ Partial Public Class frmMain
                     Else
                         ' Str puts a leading space before non-negative numbers, e.g. Str(5) = "
                         ' 5". Mid(..., 2) removes it.
-                        matchtext = Mid(Str(CheckHex), 2)
+                        matchtext = Mid(Str(VarValue), 2)
                     End If
                     strLocation = strLocation & "Var_" & X & " = " & matchtext
-                    matchtext = Mid(Str(NumberOfVars), 2)
+                    matchtext = Mid(Str(VarType), 2)
                     strLocation = strLocation & " , " & matchtext & LF
                 Next 'X
 
@@ -152,7 +150,7 @@ Partial Public Class frmMain
 
                 NumCommd = -1
                 AddLog("START_SCRIPT")
-                ReplaceGame = ""
+                PairKey = ""
                 Dim timesthrough As Integer
 
                 timesthrough = 1
@@ -177,24 +175,24 @@ Partial Public Class frmMain
 
 
                     matchtext = bin1 & bin2
-                    ReplaceGame = matchtext
+                    PairKey = matchtext
                     For Located = 0 To 264
                         If Codesetup.Pairs(Located).PairNum = matchtext Then
                             matchtext = Codesetup.Pairs(Located).Text
                             Exit For
                         End If
                     Next
-                    If ReplaceGame = matchtext And Not matchtext.EndsWith("00") Then MsgBox("Found unkown command: " & matchtext & Codesetup.LF & "Not fatal, recompiling won't be a problem!", MsgBoxStyle.Exclamation)
+                    If PairKey = matchtext And Not matchtext.EndsWith("00") Then MsgBox("Found unkown command: " & matchtext & Codesetup.LF & "Not fatal, recompiling won't be a problem!", MsgBoxStyle.Exclamation)
 
                     ' A key ending in "00" is a variable reference, and its first byte indexes the
                     ' table. For example, "0500" reads VarV(5) and VarVID(5); kind 2 is looked up
                     ' as a named INT, kind 1 becomes VAR_n and kind 0 becomes %n.
                     If matchtext.EndsWith("00") Then
                         VarNumber = Val("&H" & matchtext.Substring(0, 2))
-                        ReplaceGameC = VarV(VarNumber)
+                        RefValue = VarV(VarNumber)
 
                         If VarVID(VarNumber) = 2 Then
-                            matchtext = "INT_" & ReplaceGameC
+                            matchtext = "INT_" & RefValue
                             For Located = 0 To 261
                                 If Codesetup.Vars(Located).VarNum = matchtext Then
                                     matchtext = Codesetup.Vars(Located).Text
@@ -202,9 +200,9 @@ Partial Public Class frmMain
                                 End If
                             Next
                         ElseIf VarVID(VarNumber) = 1 Then
-                            matchtext = "VAR_" & ReplaceGameC
+                            matchtext = "VAR_" & RefValue
                         ElseIf VarVID(VarNumber) = 0 Then
-                            matchtext = ("%" & ReplaceGameC)
+                            matchtext = ("%" & RefValue)
                         End If
                     End If
 
@@ -216,8 +214,6 @@ Partial Public Class frmMain
                     If matchtext = LF & "{" Then Pre = Pre & vbTab
                     ' ENDSCRIPT stops decoding, so any bytes after it are ignored.
                     If matchtext = LF & "ENDSCRIPT" Then Exit For
-
-                    Temp = matchtext
                 Next
 
             Catch ex As Exception
@@ -284,12 +280,8 @@ Partial Public Class frmMain
 
         ScriptForm.Show()
 
-        Dim LastSlash As String
-
         ' LastIndexOf gives -1 when there is no separator, so the title becomes the whole path.
-        LastSlash = Str(OpenFile.LastIndexOf(IO.Path.DirectorySeparatorChar))
-        LastSlash = OpenFile.Substring(CInt(LastSlash) + 1)
-        ScriptForm.Text = "Script - '" & LastSlash & "'"
+        ScriptForm.Text = "Script - '" & OpenFile.Substring(OpenFile.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1) & "'"
 
         ScriptForm.Tag = OpenFile
 

@@ -6,7 +6,7 @@ Partial Public Class frmMain
 
     Private Sub TalbetecScriptingToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WildmanScriptingToolStripMenuItem.Click
         Childform = ActiveMdiChild()
-        Dim RS As String = CLanguage(Childform.txtScript.Text, Childform.WinScriptLang, 0)
+        Dim RS As String = CLanguage(Childform.txtScript.Text, Childform.WinScriptLang, ScriptLangs.Wildman)
         ' In Visual Basic an empty string also equals Nothing, so an empty result leaves the
         ' script untouched.
         If RS = Nothing Then Exit Sub
@@ -32,7 +32,7 @@ Finish:
         Childform.txtScript.Text = RS
         ' The dialect codes are 0 for Wildman, 1 for Alacn and 2 for Simple, matching the
         ' checked menu items.
-        Childform.WinScriptLang = 0
+        Childform.WinScriptLang = ScriptLangs.Wildman
         WildmanScriptingToolStripMenuItem.Checked = True
         AlacnScriptingToolStripMenuItem.Checked = False
         SimpleScriptingToolStripMenuItem.Checked = False
@@ -46,7 +46,7 @@ Finish:
 
     Private Sub SimpleScriptingToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SimpleScriptingToolStripMenuItem.Click
         Childform = ActiveMdiChild()
-        Dim RS As String = CLanguage(Childform.txtScript.Text, Childform.WinScriptLang, 2)
+        Dim RS As String = CLanguage(Childform.txtScript.Text, Childform.WinScriptLang, ScriptLangs.Simple)
         If RS = Nothing Then Exit Sub
         If RS.Length < 5 Then GoTo Finish
         If RS.Substring(0, 5) = Chr(3) & Chr(7) & "~#~" Then
@@ -59,7 +59,7 @@ Finish:
         End If
 Finish:
         Childform.txtScript.Text = RS
-        Childform.WinScriptLang = 2
+        Childform.WinScriptLang = ScriptLangs.Simple
         WildmanScriptingToolStripMenuItem.Checked = False
         AlacnScriptingToolStripMenuItem.Checked = False
         SimpleScriptingToolStripMenuItem.Checked = True
@@ -84,13 +84,13 @@ Finish:
 
         Select Case Childform.WinScriptLang
 
-            Case 0
+            Case ScriptLangs.Wildman
                 WildmanScriptingToolStripMenuItem.Checked = True
 
-            Case 1
+            Case ScriptLangs.Alacn
                 AlacnScriptingToolStripMenuItem.Checked = True
 
-            Case 2
+            Case ScriptLangs.Simple
                 SimpleScriptingToolStripMenuItem.Checked = True
 
         End Select
@@ -237,7 +237,7 @@ Finish:
             Dim Ans As DialogResult
             PrintDocument1.DefaultPageSettings = Me.PrintPageSettings
             StringToPrint = ActiveMdiChild.Controls.Item("txtScript").Text & " " 'Needed for some reason!
-            StringToPrint = Replace(StringToPrint, Chr(9), Space(6))
+            StringToPrint = Replace(StringToPrint, vbTab, Space(6))
             PrintDialog1.Document = PrintDocument1
             ' Mono's print and preview dialogs wrap the document's PrintController and leave it
             ' so, which would send the next preview to the printer or the next print into a
@@ -282,7 +282,7 @@ Finish:
             Else
                 e.HasMorePages = False
                 StringToPrint = ActiveMdiChild.Controls.Item("txtScript").Text & " " 'Needed for some reason!
-                StringToPrint = Replace(StringToPrint, Chr(9), Space(6))
+                StringToPrint = Replace(StringToPrint, vbTab, Space(6))
             End If
         Finally
 
@@ -303,7 +303,7 @@ Finish:
         Try
             PrintDocument1.DefaultPageSettings = Me.PrintPageSettings
             StringToPrint = ActiveMdiChild.Controls.Item("txtScript").Text & " " 'Needed for some reason!
-            StringToPrint = Replace(StringToPrint, Chr(9), Space(6))
+            StringToPrint = Replace(StringToPrint, vbTab, Space(6))
             PrintPreviewDialog1.Document = PrintDocument1
             Dim Controller As System.Drawing.Printing.PrintController = PrintDocument1.PrintController
             PrintPreviewDialog1.ShowDialog()
@@ -358,7 +358,7 @@ Finish:
         Y = Childform.txtScript.Top + aPoint.Y + Childform.txtScript.Font.Height + 5
         X = Childform.txtScript.Left + aPoint.X
         Childform.lstItems.Items.Clear() : Childform.lstItems.Tag = 0
-        If Childform.WinScriptLang = 0 Then VarPrefix = "VAR_" Else VarPrefix = "$"
+        If Childform.WinScriptLang = ScriptLangs.Wildman Then VarPrefix = "VAR_" Else VarPrefix = "$"
         ' Only numbers 0 to 255 are searched, each one not followed by another digit.
         For i = 0 To 255
             If System.Text.RegularExpressions.Regex.IsMatch(Childform.txtScript.Text, System.Text.RegularExpressions.Regex.Escape(VarPrefix & i) & "(?!\d)") Then

@@ -274,11 +274,11 @@ showintelliitems:
 
     Private Sub frmScript_MouseHover(sender As Object, e As System.EventArgs) Handles Me.MouseHover
         ' Values 0 to 2 name the dialects. Any other value leaves the label unchanged.
-        If WinScriptLang = 0 Then
+        If WinScriptLang = ScriptLangs.Wildman Then
             frmMain.LangToolStripStatusLabel.Text = "Wildman Scripting" + Space(20)
-        ElseIf WinScriptLang = 1 Then
+        ElseIf WinScriptLang = ScriptLangs.Alacn Then
             frmMain.LangToolStripStatusLabel.Text = "Alacn Scripting" + Space(20)
-        ElseIf WinScriptLang = 2 Then
+        ElseIf WinScriptLang = ScriptLangs.Simple Then
             frmMain.LangToolStripStatusLabel.Text = "Simple Scripting" + Space(20)
         End If
     End Sub
@@ -293,7 +293,7 @@ showintelliitems:
         ' Tag 1 marks the variable list. Those names were shown without "INT_", so the prefix is
         ' put back, except for dialect 2 names starting with ATTR.
         If lstItems.Tag = 1 Then
-            If WinScriptLang = 2 And lstItems.Text.StartsWith("ATTR") = True Then
+            If WinScriptLang = ScriptLangs.Simple And lstItems.Text.StartsWith("ATTR") = True Then
                 txtScript.SelectedText = lstItems.Text
                 IntVar = False
             Else
