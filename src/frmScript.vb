@@ -48,7 +48,7 @@ Public Class frmScript
             Loop
             ' The new line gets one tab for each tab or "{" between the line start and the caret.
             Put = LF & New String(vbTab, Indent)
-            txtScript.SelectedText = Mid(Put, 1, Put.Length)
+            txtScript.SelectedText = Put
             ' Mono's RichTextBox repaints only the caret's line after a line break is inserted,
             ' which would leave the lines below drawn stale.
             txtScript.Invalidate()
@@ -97,7 +97,7 @@ Public Class frmScript
             ' text.
             Caret = Caret - Pos
             Dim txt As String = txtScript.Text.Substring(Pos, Caret)
-            txt = Replace(txt, Chr(8), "")
+            txt = Replace(txt, ControlChars.Back, "")
             txt = Replace(txt, vbTab, "")
             txt = Replace(txt, vbLf, "")
             txt = Replace(txt, vbCr, "")
@@ -123,12 +123,10 @@ Public Class frmScript
                     For i = 0 To NumTips
                         If Tooltips(i).Find = txt Then
                             txt = CLanguage(txt, ScriptLangs.Wildman, CType(WinScriptLang, ScriptLangs))
-                            Dim start As Integer = txt.Length
                             txt &= Tooltips(i).Put
                             txt &= vbCr & vbCr & "  description: "
-                            Dim temp As String = Tooltips(i).Description
-                            txt &= temp
-                            GoTo showtheitteminotherwordsdothetooltiptoseealwayswithslongeasymorespecifictooltip
+                            txt &= Tooltips(i).Description
+                            GoTo showtooltip
                         End If
                     Next
                     Exit Sub
@@ -159,7 +157,7 @@ Public Class frmScript
             Else : Exit Sub
             End If
 
-showtheitteminotherwordsdothetooltiptoseealwayswithslongeasymorespecifictooltip:
+showtooltip:
             ' Tip texts are written in Wildman and are shown in the script's own dialect.
             txt = CLanguage(txt, ScriptLangs.Wildman, CType(WinScriptLang, ScriptLangs))
             If ShowTooltips = True Then SyntaxTip.Show(txt, txtScript, X, Y)
@@ -256,15 +254,15 @@ showintelliitems:
 
     Private Sub PasteToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles PasteToolStripMenuItem.Click
         Dim StartPoint As Integer
-        Dim Lines As Integer
+        Dim EndPoint As Integer
         StartPoint = txtScript.SelectionStart
         ' After this SelectionStart sits just past the pasted text. Colour_All takes a 1-based
         ' start, hence StartPoint + 1.
         txtScript.SelectedText = My.Computer.Clipboard.GetText(TextDataFormat.Text)
-        Lines = txtScript.SelectionStart
+        EndPoint = txtScript.SelectionStart
 
         Stabilize()
-        Colour_All(StartPoint + 1, Lines)
+        Colour_All(StartPoint + 1, EndPoint)
         DeStabilize()
     End Sub
 
@@ -322,10 +320,8 @@ showintelliitems:
     Sub Add_Items(ByVal Item As InteliItems)
         lstItems.Items.Clear()
         If Item = InteliItems.DoCommands Then
-            Dim Temp As String
             For i As Integer = 0 To NumTips
-                Temp = CLanguage(Tooltips(i).Find, ScriptLangs.Wildman, CType(WinScriptLang, ScriptLangs))
-                lstItems.Items.Add(Temp)
+                lstItems.Items.Add(CLanguage(Tooltips(i).Find, ScriptLangs.Wildman, CType(WinScriptLang, ScriptLangs)))
             Next
             ' Tag 0 marks the command list. lstItems is Sorted, so items appear alphabetically
             ' rather than in Tooltips order.
