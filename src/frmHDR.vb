@@ -10,28 +10,28 @@ Public Class frmHDR
     ''' <summary>
     ''' True while a header is loaded.
     ''' </summary>
-    Dim firstClick As Boolean = False
-    Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles tb1.KeyPress
+    Dim HeaderLoaded As Boolean = False
+    Private Sub tb1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles tb1.KeyPress
         ' Only digits get in. MaxLength 3 caps input at 999, and TextChanged clamps it to 255.
         If Char.IsNumber(e.KeyChar) = False Then
             e.Handled = True
         End If
     End Sub
 
-    Private Sub TextBox2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles tb2.KeyPress
+    Private Sub tb2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles tb2.KeyPress
         If Char.IsNumber(e.KeyChar) = False Then
             e.Handled = True
         End If
     End Sub
 
-    Private Sub TextBox3_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles tb3.KeyPress
+    Private Sub tb3_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles tb3.KeyPress
         If Char.IsNumber(e.KeyChar) = False Then
             e.Handled = True
         End If
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
-        If firstClick = True Then
+        If HeaderLoaded = True Then
             Dim result As DialogResult
             result = MessageBox.Show("Are you sure you wish to close?", "Question", MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation)
             If result <> DialogResult.Cancel Then
@@ -39,10 +39,10 @@ Public Class frmHDR
                 tb2.Text = 0
                 tb3.Text = 0
                 Text = "Header Viewer"
-                firstClick = False
+                HeaderLoaded = False
                 Me.Close()
             End If
-        ElseIf firstClick <> True Then
+        ElseIf HeaderLoaded <> True Then
             Me.Close()
         End If
     End Sub
@@ -53,25 +53,25 @@ Public Class frmHDR
         result = OpenFileDlg.ShowDialog()
         If result = DialogResult.OK Then
             x = OpenFileDlg.FileName
-            Dim lol As System.IO.FileInfo = New System.IO.FileInfo(x)
-            Dim lel As Long = lol.Length()
+            Dim HeaderInfo As System.IO.FileInfo = New System.IO.FileInfo(x)
+            Dim HeaderLength As Long = HeaderInfo.Length()
 
             ' FileGet reads as many characters as the string already holds, so this 616-character
             ' buffer makes the later read take the whole header.
             hfile = New String(Chr(0), 616)
 
             FileOpen(2, x, OpenMode.Binary)
-            If lel <> 616 Then
+            If HeaderLength <> 616 Then
                 FileClose(2)
                 MsgBox("Invalid File! Size mismatch!", MsgBoxStyle.Critical)
                 Me.Text = "Header Viewer"
                 ' The buffer was cleared above, so no header is loaded any more.
-                firstClick = False
+                HeaderLoaded = False
                 Exit Sub
             Else
                 ' Any error while opening or reading the matching .dat jumps straight to reading
                 ' the header, so a header loads even without its .dat.
-                On Error GoTo lol
+                On Error GoTo ReadHeader
                 Dim sFileName As String
                 ' Drops the last three characters and appends "dat", so "x.hdr" pairs with
                 ' "x.dat".
@@ -84,7 +84,7 @@ Public Class frmHDR
                 FileGet(3, Map)
                 FileClose(3)
             End If
-lol:        FileClose(3)
+ReadHeader: FileClose(3)
             FileGet(2, hfile)
 
             ' Mid is 1-based, so position 89 is file offset 88. Position 89 holds the player
@@ -106,7 +106,7 @@ lol:        FileClose(3)
             FileClose(2)
 
             ' Save and both close buttons rely on this flag to know a header is loaded.
-            firstClick = True
+            HeaderLoaded = True
             Me.Text = "Header Viewer: " + x
 
 
@@ -128,18 +128,18 @@ lol:        FileClose(3)
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         'save
-        If firstClick <> True Then
+        If HeaderLoaded <> True Then
             MessageBox.Show("Error! File not open!", "Alert!", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
 
         Dim result As DialogResult
-        Dim OpenFile As New SaveFileDialog
-        OpenFile.Filter = OpenFileDlg.Filter
-        OpenFile.InitialDirectory = IO.Path.GetDirectoryName(OpenFileDlg.FileName)
-        result = OpenFile.ShowDialog()
+        Dim SaveFile As New SaveFileDialog
+        SaveFile.Filter = OpenFileDlg.Filter
+        SaveFile.InitialDirectory = IO.Path.GetDirectoryName(OpenFileDlg.FileName)
+        result = SaveFile.ShowDialog()
         If result = DialogResult.OK Then
-            FileOpen(2, OpenFile.FileName, OpenMode.Binary)
+            FileOpen(2, SaveFile.FileName, OpenMode.Binary)
             ' The TextChanged handlers keep these values within 0 to 255, so each fits in one
             ' character.
             Mid(hfile, 90, 1) = Chr(CInt(tb1.Text))
@@ -158,7 +158,7 @@ lol:        FileClose(3)
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        If firstClick = True Then
+        If HeaderLoaded = True Then
             Dim result As DialogResult
             result = MessageBox.Show("Are you sure you wish to close?", "Question", MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation)
             If result <> DialogResult.Cancel Then
@@ -174,7 +174,7 @@ lol:        FileClose(3)
                 txtY.Text = ""
                 NoChange = False
                 Text = "Header Viewer"
-                firstClick = False
+                HeaderLoaded = False
             End If
         End If
     End Sub
@@ -226,7 +226,7 @@ lol:        FileClose(3)
 
     Private Sub txtX_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtX.KeyPress
         'keypresses
-        If e.KeyChar = Chr(8) Or e.KeyChar = Chr(127) Then Exit Sub
+        If e.KeyChar = ControlChars.Back Or e.KeyChar = Chr(127) Then Exit Sub
         If Not IsNumeric(e.KeyChar) Then
             ' A zero KeyChar discards the keystroke. Backspace and Delete were let through above.
             e.KeyChar = Chr(0)
@@ -238,7 +238,7 @@ lol:        FileClose(3)
         If NoChange = False Then
             ' The index is saved here because clearing the list drops the selection; it is
             ' restored after the rebuild.
-            Dim numnum As Byte = lstMarkers.SelectedIndex
+            Dim MarkerIndex As Byte = lstMarkers.SelectedIndex
             If txtX.Text = "" Then
                 ' Setting Text raises TextChanged again, which then runs with a valid value.
                 txtX.Text = "0"
@@ -247,20 +247,20 @@ lol:        FileClose(3)
                 txtX.Text = 255
             End If
 
-            Marker(numnum, 0) = CByte(txtX.Text)
+            Marker(MarkerIndex, 0) = CByte(txtX.Text)
 
             'add all markers to listbox
             lstMarkers.Items.Clear()
             For i = 0 To 255
                 lstMarkers.Items.Add("Marker " & i & " - (" & Marker(i, 0) & "," & Marker(i, 1) & ")")
             Next
-            lstMarkers.SelectedIndex = numnum
+            lstMarkers.SelectedIndex = MarkerIndex
         End If
     End Sub
 
     Private Sub txtY_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtY.KeyPress
         'keypresses
-        If e.KeyChar = Chr(8) Or e.KeyChar = Chr(127) Then Exit Sub
+        If e.KeyChar = ControlChars.Back Or e.KeyChar = Chr(127) Then Exit Sub
         If Not IsNumeric(e.KeyChar) Then
             e.KeyChar = Chr(0)
         End If
@@ -269,7 +269,7 @@ lol:        FileClose(3)
     Private Sub txtY_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtY.TextChanged
         'texty changed
         If NoChange = False Then
-            Dim numnum As Byte = lstMarkers.SelectedIndex
+            Dim MarkerIndex As Byte = lstMarkers.SelectedIndex
             If txtY.Text = "" Then
                 txtY.Text = "0"
             End If
@@ -277,14 +277,14 @@ lol:        FileClose(3)
                 txtY.Text = 255
             End If
 
-            Marker(numnum, 1) = CByte(txtY.Text)
+            Marker(MarkerIndex, 1) = CByte(txtY.Text)
 
             'add all markers to listbox
             lstMarkers.Items.Clear()
             For i = 0 To 255
                 lstMarkers.Items.Add("Marker " & i & " - (" & Marker(i, 0) & "," & Marker(i, 1) & ")")
             Next
-            lstMarkers.SelectedIndex = numnum
+            lstMarkers.SelectedIndex = MarkerIndex
         End If
     End Sub
 
@@ -302,7 +302,7 @@ lol:        FileClose(3)
 
     Private Sub tb5_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles tb5.KeyPress
         'keypresses
-        If e.KeyChar = Chr(8) Or e.KeyChar = Chr(127) Then Exit Sub
+        If e.KeyChar = ControlChars.Back Or e.KeyChar = Chr(127) Then Exit Sub
         If Not IsNumeric(e.KeyChar) Then
             e.KeyChar = Chr(0)
         End If
