@@ -77,7 +77,7 @@ Public Class Find
     End Sub
 
     Private Sub cmdReplaceAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdReplaceAll.Click
-        Dim LOOPit As Integer
+        Dim Replacements As Integer
         Dim Find As Integer
         Dim frmEdit As frmScript
 
@@ -92,15 +92,15 @@ Public Class Find
             If chkCase.Checked = False And chkWord.Checked = False Then Find = frmEdit.txtScript.Find(txtFind.Text, frmEdit.txtScript.SelectionStart + frmEdit.txtScript.SelectionLength, RichTextBoxFinds.None)
             If Find <> -1 Then frmEdit.txtScript.Select(Find, txtFind.Text.Length)
             If Find = -1 Then
-                ' LOOPit counts replacements; zero means the first search already failed.
-                If LOOPit = 0 Then MsgBox("Search text not found!", MsgBoxStyle.Exclamation) Else MsgBox("Replace Action Complete!", MsgBoxStyle.Information)
+                ' Zero replacements means the first search already failed.
+                If Replacements = 0 Then MsgBox("Search text not found!", MsgBoxStyle.Exclamation) Else MsgBox("Replace Action Complete!", MsgBoxStyle.Information)
                 Exit While
             Else
                 ' After the insert the caret sits after the replacement, so the next search starts
                 ' past it and a replacement that contains the search text is not matched again.
                 frmEdit.txtScript.SelectedText = txtReplace.Text
             End If
-            LOOPit = LOOPit + 1
+            Replacements = Replacements + 1
         End While
         frmEdit.txtScript.Focus()
     End Sub

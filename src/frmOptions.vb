@@ -1,7 +1,6 @@
 #Region "Imports"
 
 Imports System.Drawing.Printing
-Imports General
 
 #End Region
 
@@ -39,9 +38,7 @@ Public Class frmOptions
             Dim FN As String = SFD.FileName
             ' Keeps the path through its last separator, so "C:\Scripts\Path" gives "C:\Scripts\".
             ' With no separator the index is -1 and the text ends up empty.
-            Dim Ind As String = Str((FN).LastIndexOf(IO.Path.DirectorySeparatorChar))
-            Ind = FN.Substring(0, CInt(Ind) + 1)
-            txtIntDir.Text = Ind
+            txtIntDir.Text = FN.Substring(0, FN.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
         End If
     End Sub
 
