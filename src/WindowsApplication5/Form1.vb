@@ -16,7 +16,7 @@ Public Class Form1
 
     End Sub
 
-    Dim btn As Integer
+    Dim pagekind As Integer
     Dim helpdir As String
     Dim tnod As String
 
@@ -32,7 +32,7 @@ Public Class Form1
         tre_pages.SelectedNode = tre_pages.TopNode
         tre_pages.SelectedNode.SelectedImageIndex = 1
         tre_pages.SelectedNode.Expand()
-        btn = 1
+        pagekind = 1
 
         Dim ToolTip1 As New ToolTip(Me.components)
         ToolTip1.AutoPopDelay = 10000
@@ -86,14 +86,14 @@ Public Class Form1
         End If
 
         q = Split(tre_pages.SelectedNode.Tag, "~~~")
-        btn = Val(q(0))
-        Select Case btn
+        pagekind = Val(q(0))
+        Select Case pagekind
             Case 1
                 txt_urllink.Enabled = False
                 txt_urllink.Clear()
                 txt_question.Enabled = True
                 chk_last.Enabled = True
-                ' Setting Checked here fires chk_last_CheckedChanged, which sets btn back to this
+                ' Setting Checked here fires chk_last_CheckedChanged, which sets pagekind back to this
                 ' same kind.
                 chk_last.Checked = False
                 txt_question.Text = q(1)
@@ -133,7 +133,7 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' This writes the editor fields back into the node being left, using btn from the last
+    ''' This writes the editor fields back into the node being left, using pagekind from the last
     ''' AfterSelect. Without it, edits are lost on the next selection.
     ''' </summary>
     Private Sub tre_pages_BeforeSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewCancelEventArgs) Handles tre_pages.BeforeSelect
@@ -142,13 +142,13 @@ Public Class Form1
         tre_pages.SelectedNode.BackColor = Color.White
         tre_pages.SelectedNode.ForeColor = Color.Black
         ' A question page with no children falls back to image 1 once it is no longer selected.
-        If tre_pages.SelectedNode.GetNodeCount(False) = 0 And btn = 1 Then
+        If tre_pages.SelectedNode.GetNodeCount(False) = 0 And pagekind = 1 Then
             tre_pages.SelectedNode.ImageIndex = 1
         End If
-        If btn = 1 Or btn = 3 Then
-            tre_pages.SelectedNode.Tag = btn & "~~~" & txt_question.Text
+        If pagekind = 1 Or pagekind = 3 Then
+            tre_pages.SelectedNode.Tag = pagekind & "~~~" & txt_question.Text
         Else
-            tre_pages.SelectedNode.Tag = btn & "~~~" & txt_urllink.Text
+            tre_pages.SelectedNode.Tag = pagekind & "~~~" & txt_urllink.Text
             If txt_urllink.TextLength > 0 Then
                 tre_pages.SelectedNode.ImageIndex = 0
             Else
@@ -419,13 +419,13 @@ Public Class Form1
 
     Private Sub chk_last_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chk_last.CheckedChanged
         If chk_last.Checked = True Then
-            btn = 3
+            pagekind = 3
             btn_new.Enabled = False
             btn_external.Enabled = False
             tre_pages.SelectedNode.ImageIndex = 0
             tre_pages.SelectedNode.SelectedImageIndex = 0
         Else
-            btn = 1
+            pagekind = 1
             btn_new.Enabled = True
             btn_external.Enabled = True
             If tre_pages.SelectedNode.GetNodeCount(False) = 0 Then
