@@ -332,7 +332,7 @@ Finish:
         For i = 0 To VarNumOn - 1
             ' Vars holds names in dialect 0, and each is converted to the script's current dialect
             ' before display.
-            R = CLanguage(Vars(i).Text, 0, Childform.WinScriptLang)
+            R = CLanguage(Vars(i).Text, ScriptLangs.Wildman, Childform.WinScriptLang)
             If R.StartsWith("INT_") = True Then R = R.Remove(0, 4)
             Childform.lstItems.Items.Add(R)
         Next
