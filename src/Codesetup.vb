@@ -37,16 +37,16 @@ Partial Module Codesetup
     Private LCV As Integer, whatLCV As Integer
     Private HowManyOnes As Byte = 0
     Sub AddExpected(ByVal ExpLst As String)
-        Dim Texto2 As String = ""
+        Dim Token As String = ""
         ' The appended space ends the last token so it gets stored too. For example, "6 6 8 3"
-        ' yields four entries: 6, 6, 8 and 3. Runs of spaces add nothing, because an empty Texto2
+        ' yields four entries: 6, 6, 8 and 3. Runs of spaces add nothing, because an empty Token
         ' is skipped.
         ExpLst = ExpLst & " "
         For Mover As Integer = 1 To Len(ExpLst)
             If Mid(ExpLst, Mover, 1) <> " " Then
-                Texto2 = Texto2 & Mid(ExpLst, Mover, 1)
+                Token = Token & Mid(ExpLst, Mover, 1)
             Else
-                If Texto2 <> "" Then
+                If Token <> "" Then
                     ' The counter is raised before storing, so with ExpNum at 0 the first value
                     ' lands in Expected(1) and slot 0 stays unused. ExpNum is not reset here, so
                     ' each call appends after the last one. Expected has indices 0 to 100, and
@@ -54,8 +54,8 @@ Partial Module Codesetup
                     ExpNum = ExpNum + 1
                     ' Val reads only the leading number of the token, so a token that starts with
                     ' no digits is stored as 0.
-                    Expected(ExpNum) = Val(Texto2)
-                    Texto2 = ""
+                    Expected(ExpNum) = Val(Token)
+                    Token = ""
                 End If
             End If
         Next

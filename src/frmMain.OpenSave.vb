@@ -62,7 +62,7 @@ Partial Public Class frmMain
         ElseIf OpenFile.EndsWith("dat") Then
             Dim WinScriptLang As Byte
             Dim Located As Long
-            Dim SaveCode As String
+            Dim FileData As String
             Dim bin1 As String
             Dim bin2 As String
             Dim matchtext As String
@@ -83,7 +83,7 @@ Partial Public Class frmMain
 
                 If WinScriptLang <> 12 Then MsgBox("This is not a script file!", vbCritical) : Exit Sub
 
-                SaveCode = ""
+                FileData = ""
                 Located = 0
                 X = 0
                 bin1 = ""
@@ -105,16 +105,16 @@ Partial Public Class frmMain
                 FirstComm = 0
 
                 FileOpen(1, OpenFile, OpenMode.Binary)
-                SaveCode = New String(Chr(0), 10000)
+                FileData = New String(Chr(0), 10000)
                 ' The variable table starts at byte offset 0x2000 (position &H2001 counts from 1).
                 ' It holds 512 entries of 8 bytes each: 4 bytes of kind go to VarVID, then 4 bytes
                 ' of value go to VarV.
-                FileGet(1, SaveCode, &H2001)
+                FileGet(1, FileData, &H2001)
                 FileClose(1)
                 For X = 0 To 511
-                    a = Mid$(SaveCode, (X * 8) + 1, 4)
+                    a = Mid$(FileData, (X * 8) + 1, 4)
                     VarType = CVL(a)
-                    a = Mid$(SaveCode, (X * 8) + 5, 4)
+                    a = Mid$(FileData, (X * 8) + 5, 4)
                     VarValue = CVL(a)
                     VarV(X) = VarValue
                     VarVID(X) = VarType
@@ -144,8 +144,8 @@ Partial Public Class frmMain
                 fi = My.Computer.FileSystem.GetFileInfo(OpenFile)
 
                 FileOpen(1, OpenFile, OpenMode.Binary)
-                SaveCode = New String(Chr(0), fi.Length)
-                FileGet(1, SaveCode)
+                FileData = New String(Chr(0), fi.Length)
+                FileGet(1, FileData)
                 FileClose(1)
 
                 NumCommd = -1
@@ -161,14 +161,14 @@ Partial Public Class frmMain
                 For X = 1 To (fi.Length \ 2) - 1
 
                     timesthrough = timesthrough + 2
-                    bin1 = Hex(Asc(Mid$(SaveCode, timesthrough, 1)))
+                    bin1 = Hex(Asc(Mid$(FileData, timesthrough, 1)))
                     ' Hex drops leading zeros, so "A" is padded to "0A". Without this the key
                     ' would not match the four-digit PairNum codes.
                     Do Until Len(bin1) >= 2
                         bin1 = "0" & bin1
                     Loop
 
-                    bin2 = Hex(Asc(Mid$(SaveCode, timesthrough + 1, 1)))
+                    bin2 = Hex(Asc(Mid$(FileData, timesthrough + 1, 1)))
                     Do Until Len(bin2) >= 2
                         bin2 = "0" & bin2
                     Loop
